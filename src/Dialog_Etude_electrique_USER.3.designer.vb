@@ -1,0 +1,53 @@
+Partial Class Dialog_Etude_electrique_USER
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DataGridViewImageColumn1 As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton_save As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_actu_tableau As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_tailles_colonnes As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripDropDownButton10 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripMenuItem_verifier_cable_identique As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator68 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_Verife_doublon As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RichTextBox_info_commande_2 As System.Windows.Forms.RichTextBox
+    Friend WithEvents TabControl_etude_electrique As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage_carnet_cables As System.Windows.Forms.TabPage
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents ToolStrip_ouvrir_paln_verif As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents OuvrirToolStripButton_ouvrir_verification As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_effacer_tableau_verif As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents DataGridView_DWG1 As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStripButton_effacer_ligne_sans_repere_DWG2 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripLabel7 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripTextBox7 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripLabel8 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripTextBox8 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripLabel9 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripTextBox9 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_supp_lignes_sans_erreurs_DWG2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton_impoort_all_erreur_DWG2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DataGridView_DWG2 As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_actualiser_tableau_verif As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ContextMenuStrip_clique_droit__DWG2 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem_DWG2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip_clique_droit__DWG1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem_DWG1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TabPage_Parametre As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView_correspondance As System.Windows.Forms.DataGridView
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class Dialog_Etude_electrique_USER
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button_save_plugin As Button
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Button_Ajouter_ligne As Button
+    Friend WithEvents Button_save_as_plugin As Button
+    Friend WithEvents SaveFileDialog_DRANERO As SaveFileDialog
+    Friend WithEvents Label_descipriotn As Label
+    Friend WithEvents RichTextBox_commentaire As RichTextBox
+    Friend WithEvents CorrigerLensembleDesErreursSélectionnéesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CorrigerLensembleDesErreursSélectionnéesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SupprimerLesCellulesNonSélectionnéesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SupprimerLesLignesNonSélectionnéesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label8 As Label
+    Friend WithEvents ListBox_vérification As ListBox
+    Friend WithEvents ListBox_carnet_cables As ListBox
+    Friend WithEvents Button_analyser_parametre As Button
+    Friend WithEvents ToolStripSeparator28 As ToolStripSeparator
+    Friend WithEvents CheckedListBox_liste_bloc_DWG1 As CheckedListBox
+    Friend WithEvents Button_reinitialialiser As Button
+    Friend WithEvents Label6 As Label
+    Friend WithEvents CheckedListBox_liste_bloc_DWG2 As CheckedListBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label_Nbr_fichier_2 As Label
+    Friend WithEvents Label_Nbr_fichier_1 As Label
+    Friend WithEvents Button_actualiser_fichier_1 As Button
+    Friend WithEvents Button_importer_att_fichier_2 As Button
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Button_open_file_2 As Button
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents SplitContainer4 As SplitContainer
+    Friend WithEvents ToolStripLabel2 As ToolStripLabel
+    Friend WithEvents ToolStripLabel1 As ToolStripLabel
+    Friend WithEvents ToolStripLabel3 As ToolStripLabel
+    Friend WithEvents ToolStripTextBox1 As ToolStripTextBox
+    Friend WithEvents ToolStripLabel4 As ToolStripLabel
+    Friend WithEvents ToolStripTextBox2 As ToolStripTextBox
+    Friend WithEvents ToolStripButton1 As ToolStripButton
+    Friend WithEvents ToolStripSeparator15 As ToolStripSeparator
+    Friend WithEvents ToolStrip_effacer_lignes_sans_reperes_DWG2 As ToolStripButton
+    Friend WithEvents ToolStripSeparator16 As ToolStripSeparator
+    Friend WithEvents ToolStripButton2 As ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripButton3 As ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents Label3 As Label
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents ToolStripButton4 As ToolStripButton
+    Friend WithEvents SupprimerLesLignesSélectionnéesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SupprimerLesLignesSélectionnéeToolStripMenuItem As ToolStripMenuItem
+End Class
