@@ -103,7 +103,7 @@ Partial Public Class Class_Attributs
     ''' upper case. With Bool_check_en_fonction_affichage, layers that are on and not frozen start
     ''' checked.
     ''' </summary>
-    Private Sub Liste_les_layer(db As Database, Bool_check_en_fonction_affichage As Boolean, CheckedListBox_layer As CheckedListBox)
+    Friend Sub Liste_les_layer(db As Database, Bool_check_en_fonction_affichage As Boolean, CheckedListBox_layer As CheckedListBox)
         Using Tr = db.TransactionManager.StartTransaction()
             ' Opened read-only. Erased records are not opened, and layers are opened even when
             ' locked.

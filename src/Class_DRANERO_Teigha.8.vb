@@ -146,13 +146,13 @@ suite:
     Public Function Boundig_bloc_Handle(ByRef db As Database, ByVal str_handle_Bloc As String) As Double()
 
         'Retourne les points de la boite englobante du bloc Handle
-        Boundig_bloc_Handle = New Double(3) {}
+        Dim Boite(3) As Double : Boundig_bloc_Handle = Boite
         ' These zeros are what the caller gets when no entity matches or every lookup fails. An
         ' all-zero box therefore means "not found", not a block at the origin.
-        Boundig_bloc_Handle(0) = 0
-        Boundig_bloc_Handle(1) = 0
-        Boundig_bloc_Handle(2) = 0
-        Boundig_bloc_Handle(3) = 0
+        Boite(0) = 0
+        Boite(1) = 0
+        Boite(2) = 0
+        Boite(3) = 0
 
         Using trx As Transaction = db.TransactionManager.StartTransaction()
             Using bt As BlockTable = CType(db.BlockTableId.GetObject(OpenMode.ForRead),
@@ -182,10 +182,10 @@ suite:
                                         ' swallows it and the search moves on, so the result stays
                                         ' at zero.
                                         Using Entites_bloc As BlockReference = CType(obj, BlockReference)
-                                            Boundig_bloc_Handle(0) = Entites_bloc.GeometricExtents.MinPoint.Coordinate(0)
-                                            Boundig_bloc_Handle(1) = Entites_bloc.GeometricExtents.MinPoint.Coordinate(1)
-                                            Boundig_bloc_Handle(2) = Entites_bloc.GeometricExtents.MaxPoint.Coordinate(0)
-                                            Boundig_bloc_Handle(3) = Entites_bloc.GeometricExtents.MaxPoint.Coordinate(1)
+                                            Boite(0) = Entites_bloc.GeometricExtents.MinPoint.Coordinate(0)
+                                            Boite(1) = Entites_bloc.GeometricExtents.MinPoint.Coordinate(1)
+                                            Boite(2) = Entites_bloc.GeometricExtents.MaxPoint.Coordinate(0)
+                                            Boite(3) = Entites_bloc.GeometricExtents.MaxPoint.Coordinate(1)
                                             ' The first match ends the search. Returning from
                                             ' inside the Using blocks still disposes the
                                             ' reference, the records and the transaction.

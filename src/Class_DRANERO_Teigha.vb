@@ -38,7 +38,7 @@ Partial Public Class Class_DRANERO_Teigha
 
             Str_Path_File_Template = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
             ' Keeps the trailing backslash, so the template name can be appended directly.
-            Dim Str_Path_Automatique As String = Str_Path_File_Template.Substring(0, Str_Path_File_Template.LastIndexOf("\") + 1)
+            Dim Str_Path_Automatique As String = Str_Path_File_Template.Substring(0, Str_Path_File_Template.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
             Str_file_QR_CODE = Str_Path_Automatique & "QRCODE.DWG"
 
             ' Without the template nothing is generated, and the output file is not written.

@@ -306,7 +306,7 @@ Public Class Class_Fichier_Ini
     Public Function Path_Myplugin_MODEL_PLUGIN() As String
         Dim Path_Dossier As String
         Dim Uri1 As String = System.Reflection.Assembly.GetExecutingAssembly().Location.ToString
-        Path_Dossier = Uri1.Substring(0, Uri1.LastIndexOf("\") + 1)
+        Path_Dossier = Uri1.Substring(0, Uri1.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         Return Path_Dossier & "MyPlugins-MODEL\"
     End Function
 

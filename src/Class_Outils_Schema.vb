@@ -1270,7 +1270,7 @@ Public Class Class_Outils_Schema
                         ' d - 1, with 1 counted as 2, and 0 or a non-digit gives -1. Examples:
                         ' ending "3" gives 2, ending "1" or "2" gives 1, ending "A" gives -1. BAES
                         ' or TENSION in the name each add 2.
-                        Dim str_test As String = str_choix.Item(str_choix.Length - 1)
+                        Dim str_test As String = str_choix.Chars(str_choix.Length - 1)
                         Try
                             int_nbre_colonne = Convert.ToInt32(str_test)
                         Catch
@@ -1366,7 +1366,7 @@ Public Class Class_Outils_Schema
 
             Else
 
-                strString = Left$(strString, i - 1) & Chr$(Asc(strLastChar) + 1) & Mid$(strString, i + 1, l)
+                strString = Left$(strString, i - 1) & Chr(Asc(strLastChar) + 1) & Mid$(strString, i + 1, l)
 
                 Exit For
 

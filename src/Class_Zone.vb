@@ -63,17 +63,17 @@ Public Class Class_Zone
         ERREUR_Vérification_pas_de_rotation_zone = False
 
         Using trans As Transaction = db.TransactionManager.StartTransaction
-            Dim bTable As BlockTable = DirectCast(db.BlockTableId.GetObject(OpenMode.ForWrite), BlockTable)
+            Dim bTable As BlockTable = DirectCast(db.BlockTableId.GetObject(DatabaseServices.OpenMode.ForWrite), BlockTable)
             Try
 
-                Using btr As BlockTableRecord = trans.GetObject(bTable(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
+                Using btr As BlockTableRecord = trans.GetObject(bTable(BlockTableRecord.ModelSpace), DatabaseServices.OpenMode.ForWrite)
                     For Each id As ObjectId In btr
                         ' Errors on one entity are swallowed so the scan goes on with the next
                         ' one.
                         Try
                             ' Erased objects are not opened; objects on locked layers are forced
                             ' open.
-                            Using ent As DBObject = trans.GetObject(id, OpenMode.ForWrite, False, True)
+                            Using ent As DBObject = trans.GetObject(id, DatabaseServices.OpenMode.ForWrite, False, True)
                                 'Check the type of object...
                                 Dim thisObjectType As String = ""
                                 Try

@@ -153,7 +153,7 @@ Partial Public Class Dialog_Etude_electrique_USER
         If Not DWG_TEMP = Nothing Then
             If Not DWG_TEMP.Filename = "" Then
                 bool_annuler_verification = False
-                Vérifier_Deux_datagridview(DataGridView_DWG1, DataGridView_DWG2, STR_VAR_Name_Colonne_REPERE_DWG1, STR_VAR_Name_Colonne_REPERE_DWG2, , "Column_attributs_DWG1", "Column_attributs_DWG2") '------------------------------ VERIFICATION AUTOMATIQUE
+                Vérifier_Deux_datagridview(DataGridView_DWG1, DataGridView_DWG2, STR_VAR_Name_Colonne_REPERE_DWG1, STR_VAR_Name_Colonne_REPERE_DWG2, -1, "Column_attributs_DWG1", "Column_attributs_DWG2") '------------------------------ VERIFICATION AUTOMATIQUE
 
             End If
         End If
@@ -239,7 +239,7 @@ Partial Public Class Dialog_Etude_electrique_USER
                 ' row, passed as e.RowIndex.
                 If Vérifier_si_colonne_repere(DataGridView_DWG1.Columns.Item(e.ColumnIndex).Name) = True Then
                     Maj_datagridview_repere_unique(DataGridView_DWG1, DataGridView_correspondance, STR_VAR_Name_Colonne_REPERE_DWG1)
-                    Vérifier_Deux_datagridview(DataGridView_DWG1, DataGridView_DWG2, STR_VAR_Name_Colonne_REPERE_DWG1, STR_VAR_Name_Colonne_REPERE_DWG2, , "Column_attributs_DWG1", "Column_attributs_DWG2")
+                    Vérifier_Deux_datagridview(DataGridView_DWG1, DataGridView_DWG2, STR_VAR_Name_Colonne_REPERE_DWG1, STR_VAR_Name_Colonne_REPERE_DWG2, -1, "Column_attributs_DWG1", "Column_attributs_DWG2")
 
                 Else
                     Vérifier_Deux_datagridview(DataGridView_DWG1, DataGridView_DWG2, STR_VAR_Name_Colonne_REPERE_DWG1, STR_VAR_Name_Colonne_REPERE_DWG2, e.RowIndex, "Column_attributs_DWG1", "Column_attributs_DWG2")
@@ -334,7 +334,7 @@ Partial Public Class Dialog_Etude_electrique_USER
 
         ' This runs after every key press, with no row index, so the whole table is compared
         ' again.
-        Vérifier_Deux_datagridview(DataGridView_DWG1, DataGridView_DWG2, STR_VAR_Name_Colonne_REPERE_DWG1, STR_VAR_Name_Colonne_REPERE_DWG2,, "Column_attributs_DWG1", "Column_attributs_DWG2") '------------------------------ VERIFICATION AUTOMATIQUE
+        Vérifier_Deux_datagridview(DataGridView_DWG1, DataGridView_DWG2, STR_VAR_Name_Colonne_REPERE_DWG1, STR_VAR_Name_Colonne_REPERE_DWG2, -1, "Column_attributs_DWG1", "Column_attributs_DWG2") '------------------------------ VERIFICATION AUTOMATIQUE
 
 
     End Sub

@@ -298,7 +298,7 @@ Public Class Dialog_creation_maj_dossier
         Dim int_nbre_case As Integer = MyDatagridview_Indice_de_revision.RowCount - 1
         ' The row index sets the letter: row 0 is A, row 10 is K. A twelfth row would look for
         ' "Indice L - …" labels, which no row carries.
-        For int = 0 To int_nbre_case
+        For int As Integer = 0 To int_nbre_case
 
             Dim Str_paf_Indice_de_revision As String = MyDatagridview_Indice_de_revision.Item("Column_Indice", int).Value
             Dim Str_modification_Indice_de_revision As String = MyDatagridview_Indice_de_revision.Item("Column_Description_Indice", int).Value
@@ -388,7 +388,7 @@ Public Class Dialog_creation_maj_dossier
                 Using attRef As AttributeReference = CType(BlkRef.AttributeCollection(i).GetObject(OpenMode.ForWrite, False, True), AttributeReference)
 
                     'Ecriture des différents attributs
-                    For int = 0 To DataGridView_Liste_variable.RowCount - 1
+                    For int As Integer = 0 To DataGridView_Liste_variable.RowCount - 1
                         Dim Str_Nom_bloc_variableplugin As String = DataGridView_Liste_variable.Item("Column_Name", int).Value
                         Dim Str_Attribut_variableplugin As String = DataGridView_Liste_variable.Item("Column_Attribut", int).Value
                         ' Binary comparison, so the block name match is case-sensitive.

@@ -370,7 +370,7 @@ Partial Public Class Form_DRANERO_BrasaNix
             Dim old_direction As String = OpenFileDialog_DRANERO.InitialDirectory
             Dim ini As New Class_Fichier_Ini
             OpenFileDialog_DRANERO.InitialDirectory = ini.Path_Myplugin
-            Form_DRANERO_BrasaNix.bool_use_path_dossier_fct = True
+            Me.bool_use_path_dossier_fct = True
             '//////
             '// Récupérer le path en cours
             OpenFileDialog_DRANERO.InitialDirectory = STR_InitialDIRECTION()
@@ -410,8 +410,8 @@ Partial Public Class Form_DRANERO_BrasaNix
     Public Function STR_InitialDIRECTION() As String
 
 
-        If Not Form_DRANERO_BrasaNix.DWG1 = Nothing Then
-            Return System.IO.Path.GetDirectoryName(Form_DRANERO_BrasaNix.DWG1.Filename)
+        If Not Me.DWG1 = Nothing Then
+            Return System.IO.Path.GetDirectoryName(Me.DWG1.Filename)
         Else
 
 
@@ -562,7 +562,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                                     DataGridView_Dev, DataGridView_les_variables, int_image_en_cours,
                                     TextBox_HTML.Text)
 
-        Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Sauvegarde plugin " & str_Fichier_DRANERO_en_cours, Type_Couleur_texte.Noir)
+        Me.Maj_texte_information_logiciel("Sauvegarde plugin " & str_Fichier_DRANERO_en_cours, Type_Couleur_texte.Noir)
 
         '////////////////////////// Lancer la modularisation /////////////////////////////
         Using Class_DRANERO As New Class_Outils

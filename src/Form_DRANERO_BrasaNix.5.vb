@@ -16,8 +16,8 @@ Partial Public Class Form_DRANERO_BrasaNix
     Private Sub Form_DRANERO_BrasaNix_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
         ' Save_DWG is only asked when a drawing is loaded in DWG1.
-        If Not Form_DRANERO_BrasaNix.DWG1 = Nothing Then
-            If Form_DRANERO_BrasaNix.Save_DWG(Form_DRANERO_BrasaNix.DWG1, True) = False Then
+        If Not Me.DWG1 = Nothing Then
+            If Me.Save_DWG(Me.DWG1, True) = False Then
                 e.Cancel = True
             End If
         End If

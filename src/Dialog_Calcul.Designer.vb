@@ -1,0 +1,194 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Dialog_Calcul
+    Inherits System.Windows.Forms.Form
+
+    'Form remplace la méthode Dispose pour nettoyer la liste des composants.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requise par le Concepteur Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.OK_Button = New System.Windows.Forms.Button()
+        Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.Label_BD = New System.Windows.Forms.Label()
+        Me.ComboBox_BD = New System.Windows.Forms.ComboBox()
+        Me.Label_Colonne_1 = New System.Windows.Forms.Label()
+        Me.ComboBox_Colonne_1 = New System.Windows.Forms.ComboBox()
+        Me.Label_Operateur = New System.Windows.Forms.Label()
+        Me.ComboBox_Operateur = New System.Windows.Forms.ComboBox()
+        Me.Label_Colonne_2 = New System.Windows.Forms.Label()
+        Me.ComboBox_Colonne_2 = New System.Windows.Forms.ComboBox()
+        Me.Label_Colonne_resultat = New System.Windows.Forms.Label()
+        Me.ComboBox_Colonne_resultat = New System.Windows.Forms.ComboBox()
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 147)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
+        Me.TableLayoutPanel1.TabIndex = 0
+        '
+        'OK_Button
+        '
+        Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.OK_Button.Location = New System.Drawing.Point(3, 3)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "OK"
+        '
+        'Cancel_Button
+        '
+        Me.Cancel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Annuler"
+        '
+        'Label_BD
+        '
+        Me.Label_BD.AutoSize = True
+        Me.Label_BD.Location = New System.Drawing.Point(12, 15)
+        Me.Label_BD.Name = "Label_BD"
+        Me.Label_BD.TabIndex = 2
+        Me.Label_BD.Text = "Base de données :"
+        '
+        'ComboBox_BD
+        '
+        Me.ComboBox_BD.Location = New System.Drawing.Point(230, 12)
+        Me.ComboBox_BD.Name = "ComboBox_BD"
+        Me.ComboBox_BD.Size = New System.Drawing.Size(204, 21)
+        Me.ComboBox_BD.TabIndex = 3
+        Me.ComboBox_BD.Items.AddRange(New Object() {"BD 1", "BD 2"})
+        Me.ComboBox_BD.Text = "BD 1"
+        '
+        'Label_Colonne_1
+        '
+        Me.Label_Colonne_1.AutoSize = True
+        Me.Label_Colonne_1.Location = New System.Drawing.Point(12, 42)
+        Me.Label_Colonne_1.Name = "Label_Colonne_1"
+        Me.Label_Colonne_1.TabIndex = 4
+        Me.Label_Colonne_1.Text = "Colonne :"
+        '
+        'ComboBox_Colonne_1
+        '
+        Me.ComboBox_Colonne_1.Location = New System.Drawing.Point(230, 39)
+        Me.ComboBox_Colonne_1.Name = "ComboBox_Colonne_1"
+        Me.ComboBox_Colonne_1.Size = New System.Drawing.Size(204, 21)
+        Me.ComboBox_Colonne_1.TabIndex = 5
+        '
+        'Label_Operateur
+        '
+        Me.Label_Operateur.AutoSize = True
+        Me.Label_Operateur.Location = New System.Drawing.Point(12, 69)
+        Me.Label_Operateur.Name = "Label_Operateur"
+        Me.Label_Operateur.TabIndex = 6
+        Me.Label_Operateur.Text = "Opération :"
+        '
+        'ComboBox_Operateur
+        '
+        Me.ComboBox_Operateur.Location = New System.Drawing.Point(230, 66)
+        Me.ComboBox_Operateur.Name = "ComboBox_Operateur"
+        Me.ComboBox_Operateur.Size = New System.Drawing.Size(204, 21)
+        Me.ComboBox_Operateur.TabIndex = 7
+        Me.ComboBox_Operateur.Items.AddRange(New Object() {"+", "-", "*", "/"})
+        '
+        'Label_Colonne_2
+        '
+        Me.Label_Colonne_2.AutoSize = True
+        Me.Label_Colonne_2.Location = New System.Drawing.Point(12, 96)
+        Me.Label_Colonne_2.Name = "Label_Colonne_2"
+        Me.Label_Colonne_2.TabIndex = 8
+        Me.Label_Colonne_2.Text = "Colonne ou nombre :"
+        '
+        'ComboBox_Colonne_2
+        '
+        Me.ComboBox_Colonne_2.Location = New System.Drawing.Point(230, 93)
+        Me.ComboBox_Colonne_2.Name = "ComboBox_Colonne_2"
+        Me.ComboBox_Colonne_2.Size = New System.Drawing.Size(204, 21)
+        Me.ComboBox_Colonne_2.TabIndex = 9
+        '
+        'Label_Colonne_resultat
+        '
+        Me.Label_Colonne_resultat.AutoSize = True
+        Me.Label_Colonne_resultat.Location = New System.Drawing.Point(12, 123)
+        Me.Label_Colonne_resultat.Name = "Label_Colonne_resultat"
+        Me.Label_Colonne_resultat.TabIndex = 10
+        Me.Label_Colonne_resultat.Text = "Résultat dans la colonne :"
+        '
+        'ComboBox_Colonne_resultat
+        '
+        Me.ComboBox_Colonne_resultat.Location = New System.Drawing.Point(230, 120)
+        Me.ComboBox_Colonne_resultat.Name = "ComboBox_Colonne_resultat"
+        Me.ComboBox_Colonne_resultat.Size = New System.Drawing.Size(204, 21)
+        Me.ComboBox_Colonne_resultat.TabIndex = 11
+        '
+        'Dialog_Calcul
+        '
+        Me.AcceptButton = Me.OK_Button
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.Cancel_Button
+        Me.ClientSize = New System.Drawing.Size(446, 188)
+        Me.Controls.Add(Me.Label_BD)
+        Me.Controls.Add(Me.ComboBox_BD)
+        Me.Controls.Add(Me.Label_Colonne_1)
+        Me.Controls.Add(Me.ComboBox_Colonne_1)
+        Me.Controls.Add(Me.Label_Operateur)
+        Me.Controls.Add(Me.ComboBox_Operateur)
+        Me.Controls.Add(Me.Label_Colonne_2)
+        Me.Controls.Add(Me.ComboBox_Colonne_2)
+        Me.Controls.Add(Me.Label_Colonne_resultat)
+        Me.Controls.Add(Me.ComboBox_Colonne_resultat)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Dialog_Calcul"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Calcul entre colonnes"
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents Label_BD As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_BD As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Colonne_1 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_Colonne_1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Operateur As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_Operateur As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Colonne_2 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_Colonne_2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Colonne_resultat As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_Colonne_resultat As System.Windows.Forms.ComboBox
+End Class

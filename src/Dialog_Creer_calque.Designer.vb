@@ -1,0 +1,159 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Dialog_Creer_calque
+    Inherits System.Windows.Forms.Form
+
+    'Form remplace la méthode Dispose pour nettoyer la liste des composants.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requise par le Concepteur Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label_DWG = New System.Windows.Forms.Label()
+        Me.ComboBox_DWG = New System.Windows.Forms.ComboBox()
+        Me.Label_nom_calque = New System.Windows.Forms.Label()
+        Me.TextBox_nom_calque = New System.Windows.Forms.TextBox()
+        Me.Label_couleur = New System.Windows.Forms.Label()
+        Me.NumericUpDown_couleur = New System.Windows.Forms.NumericUpDown()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.OK_Button = New System.Windows.Forms.Button()
+        Me.Cancel_Button = New System.Windows.Forms.Button()
+        CType(Me.NumericUpDown_couleur, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Label_DWG
+        '
+        Me.Label_DWG.AutoSize = True
+        Me.Label_DWG.Location = New System.Drawing.Point(12, 15)
+        Me.Label_DWG.Name = "Label_DWG"
+        Me.Label_DWG.TabIndex = 1
+        Me.Label_DWG.Text = "Dessin :"
+        '
+        'ComboBox_DWG
+        '
+        Me.ComboBox_DWG.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_DWG.FormattingEnabled = True
+        Me.ComboBox_DWG.Items.AddRange(New Object() {"DWG 1", "DWG 2"})
+        Me.ComboBox_DWG.Location = New System.Drawing.Point(170, 12)
+        Me.ComboBox_DWG.Name = "ComboBox_DWG"
+        Me.ComboBox_DWG.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_DWG.TabIndex = 2
+        Me.ComboBox_DWG.SelectedIndex = 0
+        '
+        'Label_nom_calque
+        '
+        Me.Label_nom_calque.AutoSize = True
+        Me.Label_nom_calque.Location = New System.Drawing.Point(12, 42)
+        Me.Label_nom_calque.Name = "Label_nom_calque"
+        Me.Label_nom_calque.TabIndex = 3
+        Me.Label_nom_calque.Text = "Nom du calque :"
+        '
+        'TextBox_nom_calque
+        '
+        Me.TextBox_nom_calque.Location = New System.Drawing.Point(170, 39)
+        Me.TextBox_nom_calque.Name = "TextBox_nom_calque"
+        Me.TextBox_nom_calque.Size = New System.Drawing.Size(264, 21)
+        Me.TextBox_nom_calque.TabIndex = 4
+        '
+        'Label_couleur
+        '
+        Me.Label_couleur.AutoSize = True
+        Me.Label_couleur.Location = New System.Drawing.Point(12, 69)
+        Me.Label_couleur.Name = "Label_couleur"
+        Me.Label_couleur.TabIndex = 5
+        Me.Label_couleur.Text = "Couleur (index 1-255) :"
+        '
+        'NumericUpDown_couleur
+        '
+        Me.NumericUpDown_couleur.Location = New System.Drawing.Point(170, 66)
+        Me.NumericUpDown_couleur.Maximum = New Decimal(New Integer() {255, 0, 0, 0})
+        Me.NumericUpDown_couleur.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.NumericUpDown_couleur.Name = "NumericUpDown_couleur"
+        Me.NumericUpDown_couleur.Size = New System.Drawing.Size(100, 21)
+        Me.NumericUpDown_couleur.TabIndex = 6
+        Me.NumericUpDown_couleur.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 101)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
+        Me.TableLayoutPanel1.TabIndex = 0
+        '
+        'OK_Button
+        '
+        Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.OK_Button.Location = New System.Drawing.Point(3, 3)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "OK"
+        '
+        'Cancel_Button
+        '
+        Me.Cancel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Annuler"
+        '
+        'Dialog_Creer_calque
+        '
+        Me.AcceptButton = Me.OK_Button
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.Cancel_Button
+        Me.ClientSize = New System.Drawing.Size(446, 142)
+        Me.Controls.Add(Me.Label_DWG)
+        Me.Controls.Add(Me.ComboBox_DWG)
+        Me.Controls.Add(Me.Label_nom_calque)
+        Me.Controls.Add(Me.TextBox_nom_calque)
+        Me.Controls.Add(Me.Label_couleur)
+        Me.Controls.Add(Me.NumericUpDown_couleur)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Dialog_Creer_calque"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Créer un calque"
+        CType(Me.NumericUpDown_couleur, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label_DWG As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_DWG As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_nom_calque As System.Windows.Forms.Label
+    Friend WithEvents TextBox_nom_calque As System.Windows.Forms.TextBox
+    Friend WithEvents Label_couleur As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown_couleur As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+
+End Class

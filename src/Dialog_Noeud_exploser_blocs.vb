@@ -1,0 +1,91 @@
+Imports Teigha.DatabaseServices
+
+''' <summary>
+''' Explodes the model-space references of the chosen blocks of DWG1 or DWG2.
+''' </summary>
+Public Class Dialog_Noeud_exploser_blocs
+    Public Str_save As String
+
+    Private Sub Creer_save()
+        Str_save = "V0.1" & vbCrLf & ComboBox_DWG.Text & vbCrLf & CheckBox_tous_les_blocs.Checked.ToString
+        For Each Str_bloc As Object In CheckedListBox_liste_bloc.CheckedItems
+            Str_save = Str_save & vbCrLf & Str_bloc.ToString
+        Next
+    End Sub
+
+    Public Sub Load_save(ByVal Str_valeur_save As String)
+        On Error Resume Next
+        Str_save = Str_valeur_save
+        If Str_valeur_save = "" Then Exit Sub
+        Dim Lignes() As String = Str_valeur_save.Split(New String() {vbCrLf}, StringSplitOptions.None)
+        ComboBox_DWG.Text = Lignes(1)
+        CheckBox_tous_les_blocs.Checked = CBool(Lignes(2))
+        CheckedListBox_liste_bloc.Items.Clear()
+        For i As Integer = 3 To Lignes.Length - 1
+            If Lignes(i) <> "" Then CheckedListBox_liste_bloc.Items.Add(Lignes(i), True)
+        Next
+    End Sub
+
+    Private Function DWG() As Database
+        Return If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
+    End Function
+
+    Public Function Play() As Boolean
+        If DWG() Is Nothing Then
+            Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - Aucun fichier " & ComboBox_DWG.Text & " ouvert", Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
+            Return False
+        End If
+        Dim Liste_blocs As New CheckedListBox
+        Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
+            If CheckBox_tous_les_blocs.Checked Then
+                My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(Liste_blocs, DWG())
+                For i As Integer = 0 To Liste_blocs.Items.Count - 1
+                    Liste_blocs.SetItemChecked(i, True)
+                Next
+            Else
+                For Each Str_bloc As Object In CheckedListBox_liste_bloc.CheckedItems
+                    Liste_blocs.Items.Add(Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(Str_bloc.ToString), True)
+                Next
+            End If
+            If Liste_blocs.CheckedItems.Count = 0 Then
+                Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - Aucun bloc à traiter", Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
+                Return False
+            End If
+            My_Class_DRANERO_Teigha.Bloc_Exploser_Dans_ESPACE_MODEL(DWG(), Liste_blocs)
+        End Using
+        Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " : " & Liste_blocs.CheckedItems.Count & " bloc(s) traité(s)", Form_DRANERO_BrasaNix.Type_Couleur_texte.Vert)
+        Return True
+    End Function
+
+    ''' <summary>Lists the blocks of the chosen drawing, keeping checked the saved ones (even those it lacks).</summary>
+    Private Sub Lister_blocs()
+        Dim Blocs_coches As List(Of String) = CheckedListBox_liste_bloc.CheckedItems.Cast(Of Object).Select(Function(o) o.ToString).ToList
+        Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
+            My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(CheckedListBox_liste_bloc, DWG())
+        End Using
+        For Each Str_bloc As String In Blocs_coches
+            Dim i As Integer = CheckedListBox_liste_bloc.Items.IndexOf(Str_bloc)
+            If i < 0 Then i = CheckedListBox_liste_bloc.Items.Add(Str_bloc)
+            CheckedListBox_liste_bloc.SetItemChecked(i, True)
+        Next
+    End Sub
+
+    Private Sub Dialog_Noeud_exploser_blocs_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Lister_blocs()
+    End Sub
+
+    Private Sub ComboBox_DWG_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox_DWG.SelectedIndexChanged
+        If IsHandleCreated Then Lister_blocs()
+    End Sub
+
+    Private Sub OK_Button_Click(sender As System.Object, e As System.EventArgs) Handles OK_Button.Click
+        Creer_save()
+        DialogResult = System.Windows.Forms.DialogResult.OK
+        Close()
+    End Sub
+
+    Private Sub Cancel_Button_Click(sender As System.Object, e As System.EventArgs) Handles Cancel_Button.Click
+        DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Close()
+    End Sub
+End Class

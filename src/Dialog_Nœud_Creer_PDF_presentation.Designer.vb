@@ -1,0 +1,154 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Dialog_Nœud_Creer_PDF_presentation
+    Inherits System.Windows.Forms.Form
+
+    'Form remplace la méthode Dispose pour nettoyer la liste des composants.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requise par le Concepteur Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.OK_Button = New System.Windows.Forms.Button()
+        Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.Label_DWG = New System.Windows.Forms.Label()
+        Me.ComboBox_DWG = New System.Windows.Forms.ComboBox()
+        Me.Label_Colonne = New System.Windows.Forms.Label()
+        Me.ComboBox_Colonne = New System.Windows.Forms.ComboBox()
+        Me.CheckBox_fusionner = New System.Windows.Forms.CheckBox()
+        Me.CheckBox_ouvrir = New System.Windows.Forms.CheckBox()
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 122)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
+        Me.TableLayoutPanel1.TabIndex = 4
+        '
+        'OK_Button
+        '
+        Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.OK_Button.Location = New System.Drawing.Point(3, 3)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "OK"
+        '
+        'Cancel_Button
+        '
+        Me.Cancel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Annuler"
+        '
+        'Label_DWG
+        '
+        Me.Label_DWG.AutoSize = True
+        Me.Label_DWG.Location = New System.Drawing.Point(12, 15)
+        Me.Label_DWG.Name = "Label_DWG"
+        Me.Label_DWG.Text = "Dessin (et sa BD) :"
+        '
+        'ComboBox_DWG
+        '
+        Me.ComboBox_DWG.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_DWG.Items.AddRange(New Object() {"DWG 1", "DWG 2"})
+        Me.ComboBox_DWG.Location = New System.Drawing.Point(200, 12)
+        Me.ComboBox_DWG.Name = "ComboBox_DWG"
+        Me.ComboBox_DWG.Size = New System.Drawing.Size(234, 21)
+        Me.ComboBox_DWG.TabIndex = 0
+        Me.ComboBox_DWG.Text = "DWG 1"
+        '
+        'Label_Colonne
+        '
+        Me.Label_Colonne.AutoSize = True
+        Me.Label_Colonne.Location = New System.Drawing.Point(12, 42)
+        Me.Label_Colonne.Name = "Label_Colonne"
+        Me.Label_Colonne.Text = "Colonne des présentations :"
+        '
+        'ComboBox_Colonne
+        '
+        Me.ComboBox_Colonne.Location = New System.Drawing.Point(200, 39)
+        Me.ComboBox_Colonne.Name = "ComboBox_Colonne"
+        Me.ComboBox_Colonne.Size = New System.Drawing.Size(234, 21)
+        Me.ComboBox_Colonne.TabIndex = 1
+        Me.ComboBox_Colonne.Text = "DRANERO-NOM_PRESENTATION"
+        '
+        'CheckBox_fusionner
+        '
+        Me.CheckBox_fusionner.AutoSize = True
+        Me.CheckBox_fusionner.Checked = True
+        Me.CheckBox_fusionner.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.CheckBox_fusionner.Location = New System.Drawing.Point(12, 68)
+        Me.CheckBox_fusionner.Name = "CheckBox_fusionner"
+        Me.CheckBox_fusionner.TabIndex = 2
+        Me.CheckBox_fusionner.Text = "Fusionner en un seul PDF au nom du DWG (sinon un PDF par présentation)"
+        '
+        'CheckBox_ouvrir
+        '
+        Me.CheckBox_ouvrir.AutoSize = True
+        Me.CheckBox_ouvrir.Location = New System.Drawing.Point(12, 94)
+        Me.CheckBox_ouvrir.Name = "CheckBox_ouvrir"
+        Me.CheckBox_ouvrir.TabIndex = 3
+        Me.CheckBox_ouvrir.Text = "Ouvrir le PDF (ou le dossier) après l'impression"
+        '
+        'Dialog_Nœud_Creer_PDF_presentation
+        '
+        Me.AcceptButton = Me.OK_Button
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.Cancel_Button
+        Me.ClientSize = New System.Drawing.Size(446, 163)
+        Me.Controls.Add(Me.Label_DWG)
+        Me.Controls.Add(Me.ComboBox_DWG)
+        Me.Controls.Add(Me.Label_Colonne)
+        Me.Controls.Add(Me.ComboBox_Colonne)
+        Me.Controls.Add(Me.CheckBox_fusionner)
+        Me.Controls.Add(Me.CheckBox_ouvrir)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Dialog_Nœud_Creer_PDF_presentation"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Créer un PDF des présentations"
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents Label_DWG As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_DWG As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Colonne As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_Colonne As System.Windows.Forms.ComboBox
+    Friend WithEvents CheckBox_fusionner As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_ouvrir As System.Windows.Forms.CheckBox
+End Class

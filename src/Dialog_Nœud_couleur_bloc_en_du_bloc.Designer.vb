@@ -1,0 +1,161 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Dialog_Nœud_couleur_bloc_en_du_bloc
+    Inherits System.Windows.Forms.Form
+
+    'Form remplace la méthode Dispose pour nettoyer la liste des composants.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requise par le Concepteur Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label_DWG = New System.Windows.Forms.Label()
+        Me.ComboBox_DWG = New System.Windows.Forms.ComboBox()
+        Me.CheckBox_tous_les_blocs = New System.Windows.Forms.CheckBox()
+        Me.Label_liste_bloc = New System.Windows.Forms.Label()
+        Me.CheckedListBox_liste_bloc = New System.Windows.Forms.CheckedListBox()
+        Me.CheckBox_garder_hachures = New System.Windows.Forms.CheckBox()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.OK_Button = New System.Windows.Forms.Button()
+        Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Label_DWG
+        '
+        Me.Label_DWG.AutoSize = True
+        Me.Label_DWG.Location = New System.Drawing.Point(12, 15)
+        Me.Label_DWG.Name = "Label_DWG"
+        Me.Label_DWG.TabIndex = 1
+        Me.Label_DWG.Text = "Dessin :"
+        '
+        'ComboBox_DWG
+        '
+        Me.ComboBox_DWG.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_DWG.FormattingEnabled = True
+        Me.ComboBox_DWG.Items.AddRange(New Object() {"DWG 1", "DWG 2"})
+        Me.ComboBox_DWG.Location = New System.Drawing.Point(170, 12)
+        Me.ComboBox_DWG.Name = "ComboBox_DWG"
+        Me.ComboBox_DWG.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_DWG.TabIndex = 2
+        Me.ComboBox_DWG.SelectedIndex = 0
+        '
+        'CheckBox_tous_les_blocs
+        '
+        Me.CheckBox_tous_les_blocs.AutoSize = True
+        Me.CheckBox_tous_les_blocs.Location = New System.Drawing.Point(170, 41)
+        Me.CheckBox_tous_les_blocs.Name = "CheckBox_tous_les_blocs"
+        Me.CheckBox_tous_les_blocs.TabIndex = 3
+        Me.CheckBox_tous_les_blocs.Text = "Tous les blocs du dessin"
+        Me.CheckBox_tous_les_blocs.UseVisualStyleBackColor = True
+        '
+        'Label_liste_bloc
+        '
+        Me.Label_liste_bloc.AutoSize = True
+        Me.Label_liste_bloc.Location = New System.Drawing.Point(12, 67)
+        Me.Label_liste_bloc.Name = "Label_liste_bloc"
+        Me.Label_liste_bloc.TabIndex = 4
+        Me.Label_liste_bloc.Text = "Blocs à passer en DUBLOC :"
+        '
+        'CheckedListBox_liste_bloc
+        '
+        Me.CheckedListBox_liste_bloc.CheckOnClick = True
+        Me.CheckedListBox_liste_bloc.FormattingEnabled = True
+        Me.CheckedListBox_liste_bloc.Location = New System.Drawing.Point(170, 64)
+        Me.CheckedListBox_liste_bloc.Name = "CheckedListBox_liste_bloc"
+        Me.CheckedListBox_liste_bloc.Size = New System.Drawing.Size(264, 124)
+        Me.CheckedListBox_liste_bloc.TabIndex = 5
+        '
+        'CheckBox_garder_hachures
+        '
+        Me.CheckBox_garder_hachures.AutoSize = True
+        Me.CheckBox_garder_hachures.Checked = True
+        Me.CheckBox_garder_hachures.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.CheckBox_garder_hachures.Location = New System.Drawing.Point(170, 196)
+        Me.CheckBox_garder_hachures.Name = "CheckBox_garder_hachures"
+        Me.CheckBox_garder_hachures.TabIndex = 6
+        Me.CheckBox_garder_hachures.Text = "Ne pas modifier les hachures et solides"
+        Me.CheckBox_garder_hachures.UseVisualStyleBackColor = True
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 227)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
+        Me.TableLayoutPanel1.TabIndex = 0
+        '
+        'OK_Button
+        '
+        Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.OK_Button.Location = New System.Drawing.Point(3, 3)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "OK"
+        '
+        'Cancel_Button
+        '
+        Me.Cancel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Annuler"
+        '
+        'Dialog_Nœud_couleur_bloc_en_du_bloc
+        '
+        Me.AcceptButton = Me.OK_Button
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.Cancel_Button
+        Me.ClientSize = New System.Drawing.Size(446, 268)
+        Me.Controls.Add(Me.Label_DWG)
+        Me.Controls.Add(Me.ComboBox_DWG)
+        Me.Controls.Add(Me.CheckBox_tous_les_blocs)
+        Me.Controls.Add(Me.Label_liste_bloc)
+        Me.Controls.Add(Me.CheckedListBox_liste_bloc)
+        Me.Controls.Add(Me.CheckBox_garder_hachures)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Dialog_Nœud_couleur_bloc_en_du_bloc"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Couleur des blocs en DUBLOC"
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label_DWG As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_DWG As System.Windows.Forms.ComboBox
+    Friend WithEvents CheckBox_tous_les_blocs As System.Windows.Forms.CheckBox
+    Friend WithEvents Label_liste_bloc As System.Windows.Forms.Label
+    Friend WithEvents CheckedListBox_liste_bloc As System.Windows.Forms.CheckedListBox
+    Friend WithEvents CheckBox_garder_hachures As System.Windows.Forms.CheckBox
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+
+End Class

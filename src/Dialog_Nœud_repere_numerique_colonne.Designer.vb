@@ -1,0 +1,208 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Dialog_Nœud_repere_numerique_colonne
+    Inherits System.Windows.Forms.Form
+
+    'Form remplace la méthode Dispose pour nettoyer la liste des composants.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requise par le Concepteur Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.OK_Button = New System.Windows.Forms.Button()
+        Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.Label_BD = New System.Windows.Forms.Label()
+        Me.ComboBox_BD = New System.Windows.Forms.ComboBox()
+        Me.Label_Colonne = New System.Windows.Forms.Label()
+        Me.ComboBox_Colonne = New System.Windows.Forms.ComboBox()
+        Me.Label_Depart = New System.Windows.Forms.Label()
+        Me.NumericUpDown_Depart = New System.Windows.Forms.NumericUpDown()
+        Me.Label_Pas = New System.Windows.Forms.Label()
+        Me.NumericUpDown_Pas = New System.Windows.Forms.NumericUpDown()
+        Me.Label_Chiffres = New System.Windows.Forms.Label()
+        Me.NumericUpDown_Chiffres = New System.Windows.Forms.NumericUpDown()
+        Me.TableLayoutPanel1.SuspendLayout()
+        CType(Me.NumericUpDown_Depart, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NumericUpDown_Pas, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.NumericUpDown_Chiffres, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 147)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
+        Me.TableLayoutPanel1.TabIndex = 0
+        '
+        'OK_Button
+        '
+        Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.OK_Button.Location = New System.Drawing.Point(3, 3)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "OK"
+        '
+        'Cancel_Button
+        '
+        Me.Cancel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Annuler"
+        '
+        'Label_BD
+        '
+        Me.Label_BD.AutoSize = True
+        Me.Label_BD.Location = New System.Drawing.Point(12, 15)
+        Me.Label_BD.Name = "Label_BD"
+        Me.Label_BD.TabIndex = 2
+        Me.Label_BD.Text = "Base de données :"
+        '
+        'ComboBox_BD
+        '
+        Me.ComboBox_BD.Location = New System.Drawing.Point(230, 12)
+        Me.ComboBox_BD.Name = "ComboBox_BD"
+        Me.ComboBox_BD.Size = New System.Drawing.Size(204, 21)
+        Me.ComboBox_BD.TabIndex = 3
+        Me.ComboBox_BD.Items.AddRange(New Object() {"BD 1", "BD 2"})
+        Me.ComboBox_BD.Text = "BD 1"
+        '
+        'Label_Colonne
+        '
+        Me.Label_Colonne.AutoSize = True
+        Me.Label_Colonne.Location = New System.Drawing.Point(12, 42)
+        Me.Label_Colonne.Name = "Label_Colonne"
+        Me.Label_Colonne.TabIndex = 4
+        Me.Label_Colonne.Text = "Colonne à repérer :"
+        '
+        'ComboBox_Colonne
+        '
+        Me.ComboBox_Colonne.Location = New System.Drawing.Point(230, 39)
+        Me.ComboBox_Colonne.Name = "ComboBox_Colonne"
+        Me.ComboBox_Colonne.Size = New System.Drawing.Size(204, 21)
+        Me.ComboBox_Colonne.TabIndex = 5
+        '
+        'Label_Depart
+        '
+        Me.Label_Depart.AutoSize = True
+        Me.Label_Depart.Location = New System.Drawing.Point(12, 69)
+        Me.Label_Depart.Name = "Label_Depart"
+        Me.Label_Depart.TabIndex = 6
+        Me.Label_Depart.Text = "Premier numéro :"
+        '
+        'NumericUpDown_Depart
+        '
+        Me.NumericUpDown_Depart.Location = New System.Drawing.Point(230, 66)
+        Me.NumericUpDown_Depart.Name = "NumericUpDown_Depart"
+        Me.NumericUpDown_Depart.Size = New System.Drawing.Size(204, 21)
+        Me.NumericUpDown_Depart.TabIndex = 7
+        Me.NumericUpDown_Depart.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.NumericUpDown_Depart.Maximum = New Decimal(New Integer() {1000000, 0, 0, 0})
+        Me.NumericUpDown_Depart.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        '
+        'Label_Pas
+        '
+        Me.Label_Pas.AutoSize = True
+        Me.Label_Pas.Location = New System.Drawing.Point(12, 96)
+        Me.Label_Pas.Name = "Label_Pas"
+        Me.Label_Pas.TabIndex = 8
+        Me.Label_Pas.Text = "Pas :"
+        '
+        'NumericUpDown_Pas
+        '
+        Me.NumericUpDown_Pas.Location = New System.Drawing.Point(230, 93)
+        Me.NumericUpDown_Pas.Name = "NumericUpDown_Pas"
+        Me.NumericUpDown_Pas.Size = New System.Drawing.Size(204, 21)
+        Me.NumericUpDown_Pas.TabIndex = 9
+        Me.NumericUpDown_Pas.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.NumericUpDown_Pas.Maximum = New Decimal(New Integer() {10000, 0, 0, 0})
+        Me.NumericUpDown_Pas.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        '
+        'Label_Chiffres
+        '
+        Me.Label_Chiffres.AutoSize = True
+        Me.Label_Chiffres.Location = New System.Drawing.Point(12, 123)
+        Me.Label_Chiffres.Name = "Label_Chiffres"
+        Me.Label_Chiffres.TabIndex = 10
+        Me.Label_Chiffres.Text = "Nombre de chiffres (0 devant) :"
+        '
+        'NumericUpDown_Chiffres
+        '
+        Me.NumericUpDown_Chiffres.Location = New System.Drawing.Point(230, 120)
+        Me.NumericUpDown_Chiffres.Name = "NumericUpDown_Chiffres"
+        Me.NumericUpDown_Chiffres.Size = New System.Drawing.Size(204, 21)
+        Me.NumericUpDown_Chiffres.TabIndex = 11
+        Me.NumericUpDown_Chiffres.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.NumericUpDown_Chiffres.Maximum = New Decimal(New Integer() {10, 0, 0, 0})
+        Me.NumericUpDown_Chiffres.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        '
+        'Dialog_Nœud_repere_numerique_colonne
+        '
+        Me.AcceptButton = Me.OK_Button
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.Cancel_Button
+        Me.ClientSize = New System.Drawing.Size(446, 188)
+        Me.Controls.Add(Me.Label_BD)
+        Me.Controls.Add(Me.ComboBox_BD)
+        Me.Controls.Add(Me.Label_Colonne)
+        Me.Controls.Add(Me.ComboBox_Colonne)
+        Me.Controls.Add(Me.Label_Depart)
+        Me.Controls.Add(Me.NumericUpDown_Depart)
+        Me.Controls.Add(Me.Label_Pas)
+        Me.Controls.Add(Me.NumericUpDown_Pas)
+        Me.Controls.Add(Me.Label_Chiffres)
+        Me.Controls.Add(Me.NumericUpDown_Chiffres)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Dialog_Nœud_repere_numerique_colonne"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Repère numérique d'une colonne"
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        CType(Me.NumericUpDown_Depart, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NumericUpDown_Pas, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.NumericUpDown_Chiffres, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents Label_BD As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_BD As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Colonne As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_Colonne As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Depart As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown_Depart As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label_Pas As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown_Pas As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label_Chiffres As System.Windows.Forms.Label
+    Friend WithEvents NumericUpDown_Chiffres As System.Windows.Forms.NumericUpDown
+End Class

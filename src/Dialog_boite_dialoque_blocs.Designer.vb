@@ -1,0 +1,147 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Dialog_boite_dialoque_blocs
+    Inherits System.Windows.Forms.Form
+
+    'Form remplace la méthode Dispose pour nettoyer la liste des composants.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requise par le Concepteur Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.OK_Button = New System.Windows.Forms.Button()
+        Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.Label_blocs = New System.Windows.Forms.Label()
+        Me.CheckedListBox_blocs = New System.Windows.Forms.CheckedListBox()
+        Me.Label_Variable = New System.Windows.Forms.Label()
+        Me.ComboBox_Variable = New System.Windows.Forms.ComboBox()
+        Me.CheckBox_importer = New System.Windows.Forms.CheckBox()
+        Me.ComboBox_BD = New System.Windows.Forms.ComboBox()
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 241)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
+        Me.TableLayoutPanel1.TabIndex = 0
+        '
+        'OK_Button
+        '
+        Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.OK_Button.Location = New System.Drawing.Point(3, 3)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "OK"
+        '
+        'Cancel_Button
+        '
+        Me.Cancel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Annuler"
+        '
+        'Label_blocs
+        '
+        Me.Label_blocs.AutoSize = True
+        Me.Label_blocs.Location = New System.Drawing.Point(12, 12)
+        Me.Label_blocs.Name = "Label_blocs"
+        Me.Label_blocs.Text = "Blocs cochés par défaut (DWG1)"
+        '
+        'CheckedListBox_blocs
+        '
+        Me.CheckedListBox_blocs.Location = New System.Drawing.Point(12, 30)
+        Me.CheckedListBox_blocs.Name = "CheckedListBox_blocs"
+        Me.CheckedListBox_blocs.Size = New System.Drawing.Size(422, 94)
+        Me.CheckedListBox_blocs.CheckOnClick = True
+        '
+        'Label_Variable
+        '
+        Me.Label_Variable.AutoSize = True
+        Me.Label_Variable.Location = New System.Drawing.Point(12, 134)
+        Me.Label_Variable.Name = "Label_Variable"
+        Me.Label_Variable.Text = "Variable recevant les blocs choisis (séparés par ;)"
+        '
+        'ComboBox_Variable
+        '
+        Me.ComboBox_Variable.Location = New System.Drawing.Point(12, 152)
+        Me.ComboBox_Variable.Name = "ComboBox_Variable"
+        Me.ComboBox_Variable.Size = New System.Drawing.Size(422, 21)
+        '
+        'CheckBox_importer
+        '
+        Me.CheckBox_importer.Location = New System.Drawing.Point(12, 183)
+        Me.CheckBox_importer.Name = "CheckBox_importer"
+        Me.CheckBox_importer.AutoSize = True
+        Me.CheckBox_importer.Text = "Importer les attributs des blocs choisis dans la base de données"
+        '
+        'ComboBox_BD
+        '
+        Me.ComboBox_BD.Location = New System.Drawing.Point(12, 206)
+        Me.ComboBox_BD.Name = "ComboBox_BD"
+        Me.ComboBox_BD.Size = New System.Drawing.Size(422, 21)
+        Me.ComboBox_BD.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_BD.Items.AddRange(New Object() {"BD1", "BD2"})
+        Me.ComboBox_BD.Text = "BD1"
+        '
+        'Dialog_boite_dialoque_blocs
+        '
+        Me.AcceptButton = Me.OK_Button
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.Cancel_Button
+        Me.ClientSize = New System.Drawing.Size(446, 282)
+        Me.Controls.Add(Me.Label_blocs)
+        Me.Controls.Add(Me.CheckedListBox_blocs)
+        Me.Controls.Add(Me.Label_Variable)
+        Me.Controls.Add(Me.ComboBox_Variable)
+        Me.Controls.Add(Me.CheckBox_importer)
+        Me.Controls.Add(Me.ComboBox_BD)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Dialog_boite_dialoque_blocs"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Fenêtre choix des blocs"
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents Label_blocs As System.Windows.Forms.Label
+    Friend WithEvents CheckedListBox_blocs As System.Windows.Forms.CheckedListBox
+    Friend WithEvents Label_Variable As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_Variable As System.Windows.Forms.ComboBox
+    Friend WithEvents CheckBox_importer As System.Windows.Forms.CheckBox
+    Friend WithEvents ComboBox_BD As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,194 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Dialog_rechercher_remplacer
+    Inherits System.Windows.Forms.Form
+
+    'Form remplace la méthode Dispose pour nettoyer la liste des composants.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requise par le Concepteur Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label_DWG = New System.Windows.Forms.Label()
+        Me.ComboBox_DWG = New System.Windows.Forms.ComboBox()
+        Me.Label_rechercher = New System.Windows.Forms.Label()
+        Me.TextBox_rechercher = New System.Windows.Forms.TextBox()
+        Me.Label_remplacer = New System.Windows.Forms.Label()
+        Me.TextBox_remplacer = New System.Windows.Forms.TextBox()
+        Me.CheckBox_textes = New System.Windows.Forms.CheckBox()
+        Me.CheckBox_attributs = New System.Windows.Forms.CheckBox()
+        Me.CheckBox_espace_papier = New System.Windows.Forms.CheckBox()
+        Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
+        Me.OK_Button = New System.Windows.Forms.Button()
+        Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.TableLayoutPanel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Label_DWG
+        '
+        Me.Label_DWG.AutoSize = True
+        Me.Label_DWG.Location = New System.Drawing.Point(12, 15)
+        Me.Label_DWG.Name = "Label_DWG"
+        Me.Label_DWG.TabIndex = 1
+        Me.Label_DWG.Text = "Dessin :"
+        '
+        'ComboBox_DWG
+        '
+        Me.ComboBox_DWG.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_DWG.FormattingEnabled = True
+        Me.ComboBox_DWG.Items.AddRange(New Object() {"DWG 1", "DWG 2"})
+        Me.ComboBox_DWG.Location = New System.Drawing.Point(170, 12)
+        Me.ComboBox_DWG.Name = "ComboBox_DWG"
+        Me.ComboBox_DWG.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_DWG.TabIndex = 2
+        Me.ComboBox_DWG.SelectedIndex = 0
+        '
+        'Label_rechercher
+        '
+        Me.Label_rechercher.AutoSize = True
+        Me.Label_rechercher.Location = New System.Drawing.Point(12, 42)
+        Me.Label_rechercher.Name = "Label_rechercher"
+        Me.Label_rechercher.TabIndex = 3
+        Me.Label_rechercher.Text = "Rechercher :"
+        '
+        'TextBox_rechercher
+        '
+        Me.TextBox_rechercher.Location = New System.Drawing.Point(170, 39)
+        Me.TextBox_rechercher.Name = "TextBox_rechercher"
+        Me.TextBox_rechercher.Size = New System.Drawing.Size(264, 21)
+        Me.TextBox_rechercher.TabIndex = 4
+        '
+        'Label_remplacer
+        '
+        Me.Label_remplacer.AutoSize = True
+        Me.Label_remplacer.Location = New System.Drawing.Point(12, 69)
+        Me.Label_remplacer.Name = "Label_remplacer"
+        Me.Label_remplacer.TabIndex = 5
+        Me.Label_remplacer.Text = "Remplacer par :"
+        '
+        'TextBox_remplacer
+        '
+        Me.TextBox_remplacer.Location = New System.Drawing.Point(170, 66)
+        Me.TextBox_remplacer.Name = "TextBox_remplacer"
+        Me.TextBox_remplacer.Size = New System.Drawing.Size(264, 21)
+        Me.TextBox_remplacer.TabIndex = 6
+        '
+        'CheckBox_textes
+        '
+        Me.CheckBox_textes.AutoSize = True
+        Me.CheckBox_textes.Checked = True
+        Me.CheckBox_textes.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.CheckBox_textes.Location = New System.Drawing.Point(170, 95)
+        Me.CheckBox_textes.Name = "CheckBox_textes"
+        Me.CheckBox_textes.TabIndex = 7
+        Me.CheckBox_textes.Text = "Dans les textes"
+        Me.CheckBox_textes.UseVisualStyleBackColor = True
+        '
+        'CheckBox_attributs
+        '
+        Me.CheckBox_attributs.AutoSize = True
+        Me.CheckBox_attributs.Checked = True
+        Me.CheckBox_attributs.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.CheckBox_attributs.Location = New System.Drawing.Point(170, 120)
+        Me.CheckBox_attributs.Name = "CheckBox_attributs"
+        Me.CheckBox_attributs.TabIndex = 8
+        Me.CheckBox_attributs.Text = "Dans les attributs des blocs"
+        Me.CheckBox_attributs.UseVisualStyleBackColor = True
+        '
+        'CheckBox_espace_papier
+        '
+        Me.CheckBox_espace_papier.AutoSize = True
+        Me.CheckBox_espace_papier.Location = New System.Drawing.Point(170, 145)
+        Me.CheckBox_espace_papier.Name = "CheckBox_espace_papier"
+        Me.CheckBox_espace_papier.TabIndex = 9
+        Me.CheckBox_espace_papier.Text = "Dans l'espace papier aussi"
+        Me.CheckBox_espace_papier.UseVisualStyleBackColor = True
+        '
+        'TableLayoutPanel1
+        '
+        Me.TableLayoutPanel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel1.ColumnCount = 2
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
+        Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 176)
+        Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
+        Me.TableLayoutPanel1.RowCount = 1
+        Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel1.Size = New System.Drawing.Size(146, 29)
+        Me.TableLayoutPanel1.TabIndex = 0
+        '
+        'OK_Button
+        '
+        Me.OK_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.OK_Button.Location = New System.Drawing.Point(3, 3)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(67, 23)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "OK"
+        '
+        'Cancel_Button
+        '
+        Me.Cancel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.Location = New System.Drawing.Point(76, 3)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Annuler"
+        '
+        'Dialog_rechercher_remplacer
+        '
+        Me.AcceptButton = Me.OK_Button
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.Cancel_Button
+        Me.ClientSize = New System.Drawing.Size(446, 217)
+        Me.Controls.Add(Me.Label_DWG)
+        Me.Controls.Add(Me.ComboBox_DWG)
+        Me.Controls.Add(Me.Label_rechercher)
+        Me.Controls.Add(Me.TextBox_rechercher)
+        Me.Controls.Add(Me.Label_remplacer)
+        Me.Controls.Add(Me.TextBox_remplacer)
+        Me.Controls.Add(Me.CheckBox_textes)
+        Me.Controls.Add(Me.CheckBox_attributs)
+        Me.Controls.Add(Me.CheckBox_espace_papier)
+        Me.Controls.Add(Me.TableLayoutPanel1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Dialog_rechercher_remplacer"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "Rechercher et remplacer"
+        Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label_DWG As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_DWG As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_rechercher As System.Windows.Forms.Label
+    Friend WithEvents TextBox_rechercher As System.Windows.Forms.TextBox
+    Friend WithEvents Label_remplacer As System.Windows.Forms.Label
+    Friend WithEvents TextBox_remplacer As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox_textes As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_attributs As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_espace_papier As System.Windows.Forms.CheckBox
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+
+End Class
