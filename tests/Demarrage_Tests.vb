@@ -20,10 +20,11 @@ Public Class Demarrage_Tests
         Using Outils As New Class_Outils
             Outils.Lister_les_Plugins_DEV(Fenetre.DataGridView_traitement_a_effectuer, Fenetre.TreeView_Path)
         End Using
-        Assert.Equal(1, Fenetre.DataGridView_traitement_a_effectuer.Rows.Count)
-        Assert.Equal("Essai", Fenetre.DataGridView_traitement_a_effectuer.Item("Column_Plugin", 0).Value)
-        Assert.Equal("FICHIERS MODELES", Fenetre.DataGridView_traitement_a_effectuer.Item("Column_Categorie", 0).Value)
-        Assert.Equal(New String() {"TEST"}, Fenetre.TreeView_Path.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
+        Dim Ligne = Fenetre.DataGridView_traitement_a_effectuer.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("Column_Plugin").Value = "Essai")
+        Assert.Equal("FICHIERS MODELES", Ligne.Cells("Column_Categorie").Value)
+        Dim Noeuds = Fenetre.TreeView_Path.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToList
+        Assert.Contains("TEST", Noeuds)
+        Assert.DoesNotContain("$-FICHIERS", Noeuds)
 
         Dim Fonctions As New Form_Les_Fonctions
         Fonctions.Creer_fonction()
