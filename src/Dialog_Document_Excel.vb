@@ -65,7 +65,12 @@ Public Class Dialog_Document_Excel
 
         If CheckBox_choisir_fichier.Checked Then
             Using My_Class_Attributs As New Class_Attributs
-                My_Class_Attributs.BD_DATAGRIDVIEW_EXPORT_DOCUMENT_VERS_excel(BD_choisie(), Me)
+                Try
+                    My_Class_Attributs.BD_DATAGRIDVIEW_EXPORT_DOCUMENT_VERS_excel(BD_choisie(), Me)
+                Catch ex As System.ComponentModel.Win32Exception
+                    ' The file is written; only handing it to its program failed.
+                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture impossible : " & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+                End Try
             End Using
             Return True
         End If

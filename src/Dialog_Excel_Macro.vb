@@ -46,9 +46,14 @@ Public Class Dialog_Excel_Macro
         End If
 
         Using My_Class_Attributs As New Class_Attributs
-            My_Class_Attributs.EXECUTER_MACRO_PLUGINS(CheckBox_exporter_BD1.Checked, CheckBox_exporter_BD2.Checked, Str_modele, Str_destination, Str_macro,
-                                                      CheckBox_reimporter.Checked And CheckBox_exporter_BD1.Checked, CheckBox_reimporter.Checked And CheckBox_exporter_BD2.Checked,
-                                                      CheckBox_supprimer_excel.Checked, CheckBox_ouvrir_excel.Checked)
+            Try
+                My_Class_Attributs.EXECUTER_MACRO_PLUGINS(CheckBox_exporter_BD1.Checked, CheckBox_exporter_BD2.Checked, Str_modele, Str_destination, Str_macro,
+                                                          CheckBox_reimporter.Checked And CheckBox_exporter_BD1.Checked, CheckBox_reimporter.Checked And CheckBox_exporter_BD2.Checked,
+                                                          CheckBox_supprimer_excel.Checked, CheckBox_ouvrir_excel.Checked)
+            Catch ex As System.ComponentModel.Win32Exception
+                ' The workbook is written; only handing it to its program failed.
+                Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture impossible : " & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+            End Try
         End Using
         Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " : " & Str_macro & " -> " & Str_destination, Form_DRANERO_BrasaNix.Type_Couleur_texte.Vert)
         Return True

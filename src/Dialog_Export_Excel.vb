@@ -34,7 +34,12 @@ Public Class Dialog_Export_Excel
             Return False
         End If
         Using My_Class_Attributs As New Class_Attributs
-            My_Class_Attributs.BD_DATAGRIDVIEW_EXPORT_excel(BD_choisie(), CheckBox_choisir_fichier.Checked)
+            Try
+                My_Class_Attributs.BD_DATAGRIDVIEW_EXPORT_excel(BD_choisie(), CheckBox_choisir_fichier.Checked)
+            Catch ex As System.ComponentModel.Win32Exception
+                ' The file is written; only handing it to its program failed.
+                Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture impossible : " & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+            End Try
         End Using
         Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " : " & ComboBox_BD.Text & " -> " & Form_DRANERO_BrasaNix.SaveFileDialog_Excel_XLSX.FileName, Form_DRANERO_BrasaNix.Type_Couleur_texte.Vert)
         Return True

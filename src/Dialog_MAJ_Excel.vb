@@ -35,7 +35,12 @@ Public Class Dialog_MAJ_Excel
 
         If Str_fichier = "" Then
             Using My_Class_Attributs As New Class_Attributs
-                My_Class_Attributs.BD_DATAGRIDVIEW_MISE_A_JOUR_FICHIER_Excel(BD_choisie())
+                Try
+                    My_Class_Attributs.BD_DATAGRIDVIEW_MISE_A_JOUR_FICHIER_Excel(BD_choisie())
+                Catch ex As System.ComponentModel.Win32Exception
+                    ' The file is written; only handing it to its program failed.
+                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture impossible : " & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+                End Try
             End Using
         Else
             Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("MISE A JOUR EXCEL  " & Str_fichier, Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)

@@ -77,7 +77,12 @@ Public Class Dialog_Nœud_Creer_PDF_presentation
 
     Private Sub Imprimer(ByVal db As Database, ByVal Grille As DataGridView)
         Using My_Class_PDF As New Class_PDF
-            My_Class_PDF.Imprimer_suivant_Dialog_Nœud_Creer_PDF_presentation(db, Me, Grille)
+            Try
+                My_Class_PDF.Imprimer_suivant_Dialog_Nœud_Creer_PDF_presentation(db, Me, Grille)
+            Catch ex As System.ComponentModel.Win32Exception
+                ' The file is written; only handing it to its program failed.
+                Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture impossible : " & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+            End Try
         End Using
         Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " : " & Grille.Rows.Count & " présentation(s) imprimée(s) depuis " & System.IO.Path.GetFileName(db.Filename), Form_DRANERO_BrasaNix.Type_Couleur_texte.Vert)
     End Sub

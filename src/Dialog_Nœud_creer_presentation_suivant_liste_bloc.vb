@@ -46,11 +46,13 @@ Public Class Dialog_Nœud_creer_presentation_suivant_liste_bloc
 
         Dim db As Database = DWG_choisi()
         ' The layout manager acts on the working database.
+        Dim db_travail As Database = HostApplicationServices.WorkingDatabase
         HostApplicationServices.WorkingDatabase = db
         Dim lm As LayoutManager = LayoutManager.Current
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
             My_Class_DRANERO_Teigha.Création_des_presentations_en_fonction_block_modele_space(Me, db, lm, BD_choisie())
         End Using
+        If db_travail IsNot Nothing Then HostApplicationServices.WorkingDatabase = db_travail
 
         Dim ComboBox_presentations As New ComboBox
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
@@ -79,8 +81,12 @@ Public Class Dialog_Nœud_creer_presentation_suivant_liste_bloc
             Next
             Return Me.Text & " - ERREUR - Aucune présentation modèle autre que " & Str_a_ne_pas_toucher
         End If
+        Dim CheckedListBox_presentations As New CheckedListBox
+        Using My_Class_PDF As New Class_PDF
+            My_Class_PDF.Liste_Layout_dans_CheckedListBox(CheckedListBox_presentations, db)
+        End Using
         Dim Str_modele As String = Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(ComboBox_présentation_MODEL.Text)
-        If Not ComboBox_presentations.Items.Contains(Str_modele) OrElse Str_modele = Str_a_ne_pas_toucher Then
+        If Not CheckedListBox_presentations.Items.Contains(Str_modele) OrElse Str_modele = Str_a_ne_pas_toucher Then
             Return Me.Text & " - ERREUR - Présentation modèle introuvable : " & Str_modele
         End If
         Return ""
