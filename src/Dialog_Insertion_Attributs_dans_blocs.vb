@@ -42,16 +42,21 @@ Public Class Dialog_Insertion_Attributs_dans_blocs
         Dim Int_references As Integer = 0
         Using tr As Transaction = DWG().TransactionManager.StartTransaction
             Using bt As BlockTable = tr.GetObject(DWG().BlockTableId, OpenMode.ForRead)
-                Dim Definition As AttributeDefinition = Nothing
+                Dim Id_definition As ObjectId
+                Dim Bool_bloc_trouve As Boolean = False
                 For Each btrId As ObjectId In bt
                     Using btr As BlockTableRecord = tr.GetObject(btrId, OpenMode.ForWrite)
-                        If btr.Name = Str_bloc Then Definition = Definition_attribut(tr, btr, Str_tag, Str_valeur)
+                        If btr.Name = Str_bloc Then
+                            Id_definition = Definition_attribut(tr, btr, Str_tag, Str_valeur)
+                            Bool_bloc_trouve = True
+                        End If
                     End Using
                 Next
-                If Definition Is Nothing Then
+                If Not Bool_bloc_trouve Then
                     Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - Bloc introuvable : " & Str_bloc, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
                     Return False
                 End If
+                Dim Definition As AttributeDefinition = tr.GetObject(Id_definition, OpenMode.ForRead)
                 Using Espace_objet As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead)
                     For Each id As ObjectId In Espace_objet
                         Dim Ref As BlockReference = TryCast(tr.GetObject(id, OpenMode.ForWrite, False, True), BlockReference)
@@ -80,22 +85,22 @@ Public Class Dialog_Insertion_Attributs_dans_blocs
     End Function
 
     ''' <summary>The definition of the tag in the block, added below the block's last attribute when it has none.</summary>
-    Private Function Definition_attribut(tr As Transaction, btr As BlockTableRecord, Str_tag As String, Str_valeur As String) As AttributeDefinition
+    Private Function Definition_attribut(tr As Transaction, btr As BlockTableRecord, Str_tag As String, Str_valeur As String) As ObjectId
         Dim Derniere As AttributeDefinition = Nothing
         For Each id As ObjectId In btr
             Dim Def As AttributeDefinition = TryCast(tr.GetObject(id, OpenMode.ForRead), AttributeDefinition)
             If Def Is Nothing Then Continue For
-            If Def.Tag = Str_tag Then Return Def
+            If Def.Tag = Str_tag Then Return id
             Derniere = Def
         Next
-        Dim Nouvelle As New AttributeDefinition With {.Tag = Str_tag, .TextString = Str_valeur, .Height = 2.5}
-        If Derniere IsNot Nothing Then
-            Nouvelle.Height = Derniere.Height
-            Nouvelle.Position = New Point3d(Derniere.Position.X, Derniere.Position.Y - 1.5 * Derniere.Height, 0)
-        End If
-        btr.AppendEntity(Nouvelle)
-        If Derniere IsNot Nothing Then Nouvelle.Layer = Derniere.Layer
-        Return Nouvelle
+        Using Nouvelle As New AttributeDefinition With {.Tag = Str_tag, .TextString = Str_valeur, .Height = 2.5}
+            If Derniere IsNot Nothing Then
+                Nouvelle.Height = Derniere.Height
+                Nouvelle.Position = New Point3d(Derniere.Position.X, Derniere.Position.Y - 1.5 * Derniere.Height, 0)
+            End If
+            Definition_attribut = btr.AppendEntity(Nouvelle)
+            If Derniere IsNot Nothing Then Nouvelle.Layer = Derniere.Layer
+        End Using
     End Function
 
     Private Sub Lister_blocs()

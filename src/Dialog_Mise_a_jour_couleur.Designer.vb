@@ -56,7 +56,7 @@ Partial Class Dialog_Mise_a_jour_couleur
         Me.Label_couleur.Location = New System.Drawing.Point(12, 42)
         Me.Label_couleur.Name = "Label_couleur"
         Me.Label_couleur.TabIndex = 3
-        Me.Label_couleur.Text = "Couleur (nom ou numéro) :"
+        Me.Label_couleur.Text = "Couleur (nom ou n°) :"
         '
         'ComboBox_couleur
         '

@@ -65,7 +65,7 @@ Partial Class Dialog_Noeud_exploser_blocs
         Me.Label_liste_bloc.Location = New System.Drawing.Point(12, 67)
         Me.Label_liste_bloc.Name = "Label_liste_bloc"
         Me.Label_liste_bloc.TabIndex = 4
-        Me.Label_liste_bloc.Text = "Blocs à exploser :"
+        Me.Label_liste_bloc.Text = "Blocs à traiter :"
         '
         'CheckedListBox_liste_bloc
         '

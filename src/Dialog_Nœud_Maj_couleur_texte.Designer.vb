@@ -66,7 +66,7 @@ Partial Class Dialog_Nœud_Maj_couleur_texte
         Me.CheckBox_espace_objet.Location = New System.Drawing.Point(170, 77)
         Me.CheckBox_espace_objet.Name = "CheckBox_espace_objet"
         Me.CheckBox_espace_objet.TabIndex = 4
-        Me.CheckBox_espace_objet.Text = "Textes de l'espace objet"
+        Me.CheckBox_espace_objet.Text = "Dans l'espace objet"
         Me.CheckBox_espace_objet.UseVisualStyleBackColor = True
         '
         'CheckBox_blocs
@@ -77,7 +77,7 @@ Partial Class Dialog_Nœud_Maj_couleur_texte
         Me.CheckBox_blocs.Location = New System.Drawing.Point(170, 102)
         Me.CheckBox_blocs.Name = "CheckBox_blocs"
         Me.CheckBox_blocs.TabIndex = 5
-        Me.CheckBox_blocs.Text = "Textes dans les blocs et présentations"
+        Me.CheckBox_blocs.Text = "Dans les blocs et présentations"
         Me.CheckBox_blocs.UseVisualStyleBackColor = True
         '
         'TableLayoutPanel1

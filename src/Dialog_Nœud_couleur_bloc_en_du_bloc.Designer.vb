@@ -66,7 +66,7 @@ Partial Class Dialog_Nœud_couleur_bloc_en_du_bloc
         Me.Label_liste_bloc.Location = New System.Drawing.Point(12, 67)
         Me.Label_liste_bloc.Name = "Label_liste_bloc"
         Me.Label_liste_bloc.TabIndex = 4
-        Me.Label_liste_bloc.Text = "Blocs à passer en DUBLOC :"
+        Me.Label_liste_bloc.Text = "Blocs à traiter :"
         '
         'CheckedListBox_liste_bloc
         '
@@ -85,7 +85,7 @@ Partial Class Dialog_Nœud_couleur_bloc_en_du_bloc
         Me.CheckBox_garder_hachures.Location = New System.Drawing.Point(170, 196)
         Me.CheckBox_garder_hachures.Name = "CheckBox_garder_hachures"
         Me.CheckBox_garder_hachures.TabIndex = 6
-        Me.CheckBox_garder_hachures.Text = "Ne pas modifier les hachures et solides"
+        Me.CheckBox_garder_hachures.Text = "Sauf les hachures et solides"
         Me.CheckBox_garder_hachures.UseVisualStyleBackColor = True
         '
         'TableLayoutPanel1
