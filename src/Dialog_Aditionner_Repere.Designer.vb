@@ -20,11 +20,151 @@ Partial Class Dialog_Aditionner_Repere
     'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label_DWG = New System.Windows.Forms.Label()
+        Me.ComboBox_DWG = New System.Windows.Forms.ComboBox()
+        Me.Label_BD = New System.Windows.Forms.Label()
+        Me.ComboBox_BD = New System.Windows.Forms.ComboBox()
+        Me.Label_colonne = New System.Windows.Forms.Label()
+        Me.ComboBox_colonne = New System.Windows.Forms.ComboBox()
+        Me.Label_bloc_recepteur = New System.Windows.Forms.Label()
+        Me.ComboBox_bloc_recepteur = New System.Windows.Forms.ComboBox()
+        Me.Label_attribut_recepteur = New System.Windows.Forms.Label()
+        Me.ComboBox_attribut_recepteur = New System.Windows.Forms.ComboBox()
+        Me.Label_valeur_defaut = New System.Windows.Forms.Label()
+        Me.TextBox_valeur_defaut = New System.Windows.Forms.TextBox()
+        Me.CheckBox_supprimer_dernier_caractere = New System.Windows.Forms.CheckBox()
+        Me.Label_texte_fin = New System.Windows.Forms.Label()
+        Me.TextBox_texte_fin = New System.Windows.Forms.TextBox()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
+        '
+        'Label_DWG
+        '
+        Me.Label_DWG.AutoSize = True
+        Me.Label_DWG.Location = New System.Drawing.Point(12, 15)
+        Me.Label_DWG.Name = "Label_DWG"
+        Me.Label_DWG.TabIndex = 1
+        Me.Label_DWG.Text = "Dessin :"
+        '
+        'ComboBox_DWG
+        '
+        Me.ComboBox_DWG.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_DWG.FormattingEnabled = True
+        Me.ComboBox_DWG.Items.AddRange(New Object() {"DWG 1", "DWG 2"})
+        Me.ComboBox_DWG.Location = New System.Drawing.Point(170, 12)
+        Me.ComboBox_DWG.Name = "ComboBox_DWG"
+        Me.ComboBox_DWG.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_DWG.TabIndex = 2
+        Me.ComboBox_DWG.SelectedIndex = 0
+        '
+        'Label_BD
+        '
+        Me.Label_BD.AutoSize = True
+        Me.Label_BD.Location = New System.Drawing.Point(12, 42)
+        Me.Label_BD.Name = "Label_BD"
+        Me.Label_BD.TabIndex = 3
+        Me.Label_BD.Text = "Base de données :"
+        '
+        'ComboBox_BD
+        '
+        Me.ComboBox_BD.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_BD.FormattingEnabled = True
+        Me.ComboBox_BD.Items.AddRange(New Object() {"BD 1", "BD 2"})
+        Me.ComboBox_BD.Location = New System.Drawing.Point(170, 39)
+        Me.ComboBox_BD.Name = "ComboBox_BD"
+        Me.ComboBox_BD.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_BD.TabIndex = 4
+        Me.ComboBox_BD.SelectedIndex = 0
+        '
+        'Label_colonne
+        '
+        Me.Label_colonne.AutoSize = True
+        Me.Label_colonne.Location = New System.Drawing.Point(12, 69)
+        Me.Label_colonne.Name = "Label_colonne"
+        Me.Label_colonne.TabIndex = 5
+        Me.Label_colonne.Text = "Colonne à additionner :"
+        '
+        'ComboBox_colonne
+        '
+        Me.ComboBox_colonne.FormattingEnabled = True
+        Me.ComboBox_colonne.Location = New System.Drawing.Point(170, 66)
+        Me.ComboBox_colonne.Name = "ComboBox_colonne"
+        Me.ComboBox_colonne.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_colonne.TabIndex = 6
+        '
+        'Label_bloc_recepteur
+        '
+        Me.Label_bloc_recepteur.AutoSize = True
+        Me.Label_bloc_recepteur.Location = New System.Drawing.Point(12, 96)
+        Me.Label_bloc_recepteur.Name = "Label_bloc_recepteur"
+        Me.Label_bloc_recepteur.TabIndex = 7
+        Me.Label_bloc_recepteur.Text = "Bloc récepteur :"
+        '
+        'ComboBox_bloc_recepteur
+        '
+        Me.ComboBox_bloc_recepteur.FormattingEnabled = True
+        Me.ComboBox_bloc_recepteur.Location = New System.Drawing.Point(170, 93)
+        Me.ComboBox_bloc_recepteur.Name = "ComboBox_bloc_recepteur"
+        Me.ComboBox_bloc_recepteur.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_bloc_recepteur.TabIndex = 8
+        '
+        'Label_attribut_recepteur
+        '
+        Me.Label_attribut_recepteur.AutoSize = True
+        Me.Label_attribut_recepteur.Location = New System.Drawing.Point(12, 123)
+        Me.Label_attribut_recepteur.Name = "Label_attribut_recepteur"
+        Me.Label_attribut_recepteur.TabIndex = 9
+        Me.Label_attribut_recepteur.Text = "Attribut récepteur :"
+        '
+        'ComboBox_attribut_recepteur
+        '
+        Me.ComboBox_attribut_recepteur.FormattingEnabled = True
+        Me.ComboBox_attribut_recepteur.Location = New System.Drawing.Point(170, 120)
+        Me.ComboBox_attribut_recepteur.Name = "ComboBox_attribut_recepteur"
+        Me.ComboBox_attribut_recepteur.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_attribut_recepteur.TabIndex = 10
+        '
+        'Label_valeur_defaut
+        '
+        Me.Label_valeur_defaut.AutoSize = True
+        Me.Label_valeur_defaut.Location = New System.Drawing.Point(12, 150)
+        Me.Label_valeur_defaut.Name = "Label_valeur_defaut"
+        Me.Label_valeur_defaut.TabIndex = 11
+        Me.Label_valeur_defaut.Text = "Valeur par défaut :"
+        '
+        'TextBox_valeur_defaut
+        '
+        Me.TextBox_valeur_defaut.Location = New System.Drawing.Point(170, 147)
+        Me.TextBox_valeur_defaut.Name = "TextBox_valeur_defaut"
+        Me.TextBox_valeur_defaut.Size = New System.Drawing.Size(264, 21)
+        Me.TextBox_valeur_defaut.TabIndex = 12
+        '
+        'CheckBox_supprimer_dernier_caractere
+        '
+        Me.CheckBox_supprimer_dernier_caractere.AutoSize = True
+        Me.CheckBox_supprimer_dernier_caractere.Location = New System.Drawing.Point(12, 176)
+        Me.CheckBox_supprimer_dernier_caractere.Name = "CheckBox_supprimer_dernier_caractere"
+        Me.CheckBox_supprimer_dernier_caractere.Text = "Enlever le dernier caractère des valeurs (unité)"
+        Me.CheckBox_supprimer_dernier_caractere.UseVisualStyleBackColor = True
+        Me.CheckBox_supprimer_dernier_caractere.TabIndex = 13
+        '
+        'Label_texte_fin
+        '
+        Me.Label_texte_fin.AutoSize = True
+        Me.Label_texte_fin.Location = New System.Drawing.Point(12, 204)
+        Me.Label_texte_fin.Name = "Label_texte_fin"
+        Me.Label_texte_fin.TabIndex = 14
+        Me.Label_texte_fin.Text = "Texte après le total :"
+        '
+        'TextBox_texte_fin
+        '
+        Me.TextBox_texte_fin.Location = New System.Drawing.Point(170, 201)
+        Me.TextBox_texte_fin.Name = "TextBox_texte_fin"
+        Me.TextBox_texte_fin.Size = New System.Drawing.Size(264, 21)
+        Me.TextBox_texte_fin.TabIndex = 15
         '
         'TableLayoutPanel1
         '
@@ -34,7 +174,7 @@ Partial Class Dialog_Aditionner_Repere
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 18)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 236)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -59,7 +199,6 @@ Partial Class Dialog_Aditionner_Repere
         Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "Annuler"
-
         '
         'Dialog_Aditionner_Repere
         '
@@ -67,8 +206,22 @@ Partial Class Dialog_Aditionner_Repere
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(446, 59)
-
+        Me.ClientSize = New System.Drawing.Size(446, 277)
+        Me.Controls.Add(Me.Label_DWG)
+        Me.Controls.Add(Me.ComboBox_DWG)
+        Me.Controls.Add(Me.Label_BD)
+        Me.Controls.Add(Me.ComboBox_BD)
+        Me.Controls.Add(Me.Label_colonne)
+        Me.Controls.Add(Me.ComboBox_colonne)
+        Me.Controls.Add(Me.Label_bloc_recepteur)
+        Me.Controls.Add(Me.ComboBox_bloc_recepteur)
+        Me.Controls.Add(Me.Label_attribut_recepteur)
+        Me.Controls.Add(Me.ComboBox_attribut_recepteur)
+        Me.Controls.Add(Me.Label_valeur_defaut)
+        Me.Controls.Add(Me.TextBox_valeur_defaut)
+        Me.Controls.Add(Me.CheckBox_supprimer_dernier_caractere)
+        Me.Controls.Add(Me.Label_texte_fin)
+        Me.Controls.Add(Me.TextBox_texte_fin)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -82,6 +235,21 @@ Partial Class Dialog_Aditionner_Repere
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents Label_DWG As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_DWG As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_BD As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_BD As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_colonne As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_colonne As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_bloc_recepteur As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_bloc_recepteur As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_attribut_recepteur As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_attribut_recepteur As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_valeur_defaut As System.Windows.Forms.Label
+    Friend WithEvents TextBox_valeur_defaut As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox_supprimer_dernier_caractere As System.Windows.Forms.CheckBox
+    Friend WithEvents Label_texte_fin As System.Windows.Forms.Label
+    Friend WithEvents TextBox_texte_fin As System.Windows.Forms.TextBox
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button

@@ -20,11 +20,71 @@ Partial Class Dialog_Propager_couleur
     'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label_DWG = New System.Windows.Forms.Label()
+        Me.ComboBox_DWG = New System.Windows.Forms.ComboBox()
+        Me.Label_BD = New System.Windows.Forms.Label()
+        Me.ComboBox_BD = New System.Windows.Forms.ComboBox()
+        Me.Label_bloc_emetteur = New System.Windows.Forms.Label()
+        Me.ComboBox_bloc_emetteur = New System.Windows.Forms.ComboBox()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
+        '
+        'Label_DWG
+        '
+        Me.Label_DWG.AutoSize = True
+        Me.Label_DWG.Location = New System.Drawing.Point(12, 15)
+        Me.Label_DWG.Name = "Label_DWG"
+        Me.Label_DWG.TabIndex = 1
+        Me.Label_DWG.Text = "Dessin :"
+        '
+        'ComboBox_DWG
+        '
+        Me.ComboBox_DWG.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_DWG.FormattingEnabled = True
+        Me.ComboBox_DWG.Items.AddRange(New Object() {"DWG 1", "DWG 2"})
+        Me.ComboBox_DWG.Location = New System.Drawing.Point(170, 12)
+        Me.ComboBox_DWG.Name = "ComboBox_DWG"
+        Me.ComboBox_DWG.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_DWG.TabIndex = 2
+        Me.ComboBox_DWG.SelectedIndex = 0
+        '
+        'Label_BD
+        '
+        Me.Label_BD.AutoSize = True
+        Me.Label_BD.Location = New System.Drawing.Point(12, 42)
+        Me.Label_BD.Name = "Label_BD"
+        Me.Label_BD.TabIndex = 3
+        Me.Label_BD.Text = "Base de données :"
+        '
+        'ComboBox_BD
+        '
+        Me.ComboBox_BD.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_BD.FormattingEnabled = True
+        Me.ComboBox_BD.Items.AddRange(New Object() {"BD 1", "BD 2"})
+        Me.ComboBox_BD.Location = New System.Drawing.Point(170, 39)
+        Me.ComboBox_BD.Name = "ComboBox_BD"
+        Me.ComboBox_BD.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_BD.TabIndex = 4
+        Me.ComboBox_BD.SelectedIndex = 0
+        '
+        'Label_bloc_emetteur
+        '
+        Me.Label_bloc_emetteur.AutoSize = True
+        Me.Label_bloc_emetteur.Location = New System.Drawing.Point(12, 69)
+        Me.Label_bloc_emetteur.Name = "Label_bloc_emetteur"
+        Me.Label_bloc_emetteur.TabIndex = 5
+        Me.Label_bloc_emetteur.Text = "Bloc émetteur (* = tous) :"
+        '
+        'ComboBox_bloc_emetteur
+        '
+        Me.ComboBox_bloc_emetteur.FormattingEnabled = True
+        Me.ComboBox_bloc_emetteur.Location = New System.Drawing.Point(170, 66)
+        Me.ComboBox_bloc_emetteur.Name = "ComboBox_bloc_emetteur"
+        Me.ComboBox_bloc_emetteur.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_bloc_emetteur.TabIndex = 6
         '
         'TableLayoutPanel1
         '
@@ -34,7 +94,7 @@ Partial Class Dialog_Propager_couleur
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 18)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 101)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -59,7 +119,6 @@ Partial Class Dialog_Propager_couleur
         Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "Annuler"
-
         '
         'Dialog_Propager_couleur
         '
@@ -67,8 +126,13 @@ Partial Class Dialog_Propager_couleur
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(446, 59)
-
+        Me.ClientSize = New System.Drawing.Size(446, 142)
+        Me.Controls.Add(Me.Label_DWG)
+        Me.Controls.Add(Me.ComboBox_DWG)
+        Me.Controls.Add(Me.Label_BD)
+        Me.Controls.Add(Me.ComboBox_BD)
+        Me.Controls.Add(Me.Label_bloc_emetteur)
+        Me.Controls.Add(Me.ComboBox_bloc_emetteur)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -82,6 +146,12 @@ Partial Class Dialog_Propager_couleur
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents Label_DWG As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_DWG As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_BD As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_BD As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_bloc_emetteur As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_bloc_emetteur As System.Windows.Forms.ComboBox
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button

@@ -20,11 +20,109 @@ Partial Class Dialog_Transfert_Attributs_zone
     'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label_info = New System.Windows.Forms.Label()
+        Me.Label_bloc_emetteur = New System.Windows.Forms.Label()
+        Me.ComboBox_bloc_emetteur = New System.Windows.Forms.ComboBox()
+        Me.Label_attribut_emetteur = New System.Windows.Forms.Label()
+        Me.ComboBox_attribut_emetteur = New System.Windows.Forms.ComboBox()
+        Me.Label_bloc_recepteur = New System.Windows.Forms.Label()
+        Me.ComboBox_bloc_recepteur = New System.Windows.Forms.ComboBox()
+        Me.Label_attribut_recepteur = New System.Windows.Forms.Label()
+        Me.ComboBox_attribut_recepteur = New System.Windows.Forms.ComboBox()
+        Me.Label_valeur_defaut = New System.Windows.Forms.Label()
+        Me.TextBox_valeur_defaut = New System.Windows.Forms.TextBox()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
+        '
+        'Label_info
+        '
+        Me.Label_info.Location = New System.Drawing.Point(12, 12)
+        Me.Label_info.Name = "Label_info"
+        Me.Label_info.Size = New System.Drawing.Size(422, 40)
+        Me.Label_info.Text = "Zones : blocs DRANERO-ZONE (sans rotation) de DWG 1, blocs : BD 1. BD 2 sert de table de travail et est vidée."
+        Me.Label_info.TabIndex = 1
+        '
+        'Label_bloc_emetteur
+        '
+        Me.Label_bloc_emetteur.AutoSize = True
+        Me.Label_bloc_emetteur.Location = New System.Drawing.Point(12, 61)
+        Me.Label_bloc_emetteur.Name = "Label_bloc_emetteur"
+        Me.Label_bloc_emetteur.TabIndex = 2
+        Me.Label_bloc_emetteur.Text = "Bloc émetteur (* = tous) :"
+        '
+        'ComboBox_bloc_emetteur
+        '
+        Me.ComboBox_bloc_emetteur.FormattingEnabled = True
+        Me.ComboBox_bloc_emetteur.Location = New System.Drawing.Point(170, 58)
+        Me.ComboBox_bloc_emetteur.Name = "ComboBox_bloc_emetteur"
+        Me.ComboBox_bloc_emetteur.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_bloc_emetteur.TabIndex = 3
+        '
+        'Label_attribut_emetteur
+        '
+        Me.Label_attribut_emetteur.AutoSize = True
+        Me.Label_attribut_emetteur.Location = New System.Drawing.Point(12, 88)
+        Me.Label_attribut_emetteur.Name = "Label_attribut_emetteur"
+        Me.Label_attribut_emetteur.TabIndex = 4
+        Me.Label_attribut_emetteur.Text = "Attribut émetteur :"
+        '
+        'ComboBox_attribut_emetteur
+        '
+        Me.ComboBox_attribut_emetteur.FormattingEnabled = True
+        Me.ComboBox_attribut_emetteur.Location = New System.Drawing.Point(170, 85)
+        Me.ComboBox_attribut_emetteur.Name = "ComboBox_attribut_emetteur"
+        Me.ComboBox_attribut_emetteur.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_attribut_emetteur.TabIndex = 5
+        '
+        'Label_bloc_recepteur
+        '
+        Me.Label_bloc_recepteur.AutoSize = True
+        Me.Label_bloc_recepteur.Location = New System.Drawing.Point(12, 115)
+        Me.Label_bloc_recepteur.Name = "Label_bloc_recepteur"
+        Me.Label_bloc_recepteur.TabIndex = 6
+        Me.Label_bloc_recepteur.Text = "Bloc récepteur (* = tous) :"
+        '
+        'ComboBox_bloc_recepteur
+        '
+        Me.ComboBox_bloc_recepteur.FormattingEnabled = True
+        Me.ComboBox_bloc_recepteur.Location = New System.Drawing.Point(170, 112)
+        Me.ComboBox_bloc_recepteur.Name = "ComboBox_bloc_recepteur"
+        Me.ComboBox_bloc_recepteur.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_bloc_recepteur.TabIndex = 7
+        '
+        'Label_attribut_recepteur
+        '
+        Me.Label_attribut_recepteur.AutoSize = True
+        Me.Label_attribut_recepteur.Location = New System.Drawing.Point(12, 142)
+        Me.Label_attribut_recepteur.Name = "Label_attribut_recepteur"
+        Me.Label_attribut_recepteur.TabIndex = 8
+        Me.Label_attribut_recepteur.Text = "Attribut récepteur :"
+        '
+        'ComboBox_attribut_recepteur
+        '
+        Me.ComboBox_attribut_recepteur.FormattingEnabled = True
+        Me.ComboBox_attribut_recepteur.Location = New System.Drawing.Point(170, 139)
+        Me.ComboBox_attribut_recepteur.Name = "ComboBox_attribut_recepteur"
+        Me.ComboBox_attribut_recepteur.Size = New System.Drawing.Size(264, 21)
+        Me.ComboBox_attribut_recepteur.TabIndex = 9
+        '
+        'Label_valeur_defaut
+        '
+        Me.Label_valeur_defaut.AutoSize = True
+        Me.Label_valeur_defaut.Location = New System.Drawing.Point(12, 169)
+        Me.Label_valeur_defaut.Name = "Label_valeur_defaut"
+        Me.Label_valeur_defaut.TabIndex = 10
+        Me.Label_valeur_defaut.Text = "Valeur par défaut :"
+        '
+        'TextBox_valeur_defaut
+        '
+        Me.TextBox_valeur_defaut.Location = New System.Drawing.Point(170, 166)
+        Me.TextBox_valeur_defaut.Name = "TextBox_valeur_defaut"
+        Me.TextBox_valeur_defaut.Size = New System.Drawing.Size(264, 21)
+        Me.TextBox_valeur_defaut.TabIndex = 11
         '
         'TableLayoutPanel1
         '
@@ -34,7 +132,7 @@ Partial Class Dialog_Transfert_Attributs_zone
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 18)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 201)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -59,7 +157,6 @@ Partial Class Dialog_Transfert_Attributs_zone
         Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "Annuler"
-
         '
         'Dialog_Transfert_Attributs_zone
         '
@@ -67,8 +164,18 @@ Partial Class Dialog_Transfert_Attributs_zone
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(446, 59)
-
+        Me.ClientSize = New System.Drawing.Size(446, 242)
+        Me.Controls.Add(Me.Label_info)
+        Me.Controls.Add(Me.Label_bloc_emetteur)
+        Me.Controls.Add(Me.ComboBox_bloc_emetteur)
+        Me.Controls.Add(Me.Label_attribut_emetteur)
+        Me.Controls.Add(Me.ComboBox_attribut_emetteur)
+        Me.Controls.Add(Me.Label_bloc_recepteur)
+        Me.Controls.Add(Me.ComboBox_bloc_recepteur)
+        Me.Controls.Add(Me.Label_attribut_recepteur)
+        Me.Controls.Add(Me.ComboBox_attribut_recepteur)
+        Me.Controls.Add(Me.Label_valeur_defaut)
+        Me.Controls.Add(Me.TextBox_valeur_defaut)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -82,6 +189,17 @@ Partial Class Dialog_Transfert_Attributs_zone
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents Label_info As System.Windows.Forms.Label
+    Friend WithEvents Label_bloc_emetteur As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_bloc_emetteur As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_attribut_emetteur As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_attribut_emetteur As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_bloc_recepteur As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_bloc_recepteur As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_attribut_recepteur As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_attribut_recepteur As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_valeur_defaut As System.Windows.Forms.Label
+    Friend WithEvents TextBox_valeur_defaut As System.Windows.Forms.TextBox
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button

@@ -20,11 +20,20 @@ Partial Class Dialog_Zones_Info
     'REMARQUE : la procédure suivante est requise par le Concepteur Windows Form
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label_info = New System.Windows.Forms.Label()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
+        '
+        'Label_info
+        '
+        Me.Label_info.Location = New System.Drawing.Point(12, 12)
+        Me.Label_info.Name = "Label_info"
+        Me.Label_info.Size = New System.Drawing.Size(422, 40)
+        Me.Label_info.Text = "Zones : blocs DRANERO-ZONE (sans rotation) de DWG 1, blocs : BD 1. BD 2 sert de table de travail et est vidée. Ajoute à BD 1 la colonne DRANERO-ZONE."
+        Me.Label_info.TabIndex = 1
         '
         'TableLayoutPanel1
         '
@@ -34,7 +43,7 @@ Partial Class Dialog_Zones_Info
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 18)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 66)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -59,7 +68,6 @@ Partial Class Dialog_Zones_Info
         Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "Annuler"
-
         '
         'Dialog_Zones_Info
         '
@@ -67,8 +75,8 @@ Partial Class Dialog_Zones_Info
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(446, 59)
-
+        Me.ClientSize = New System.Drawing.Size(446, 107)
+        Me.Controls.Add(Me.Label_info)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -82,6 +90,7 @@ Partial Class Dialog_Zones_Info
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents Label_info As System.Windows.Forms.Label
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
