@@ -8,6 +8,8 @@ Public Module Harness
     Private ReadOnly Deja As New HashSet(Of Form)
     Private Veilleur As Threading.Timer
     Public Dossier As String
+    ''' <summary>Called on each box just before it gets its answer (e.g. to fill a dialog and press its own OK button).</summary>
+    Public Avant_de_repondre As Action(Of Form)
 
     ''' <summary>The main window, built once for the whole run, as Load leaves it after the licence check.</summary>
     Public Function Principal() As Form_DRANERO_BrasaNix
@@ -47,14 +49,28 @@ Public Module Harness
         Catch
             Exit Sub
         End Try
+        SyncLock Reponses
+            Deja.RemoveWhere(Function(f) Not f.Visible) ' a box shown again (file dialogs are reused) is answered again
+        End SyncLock
         For Each f In Modales
             SyncLock Reponses
                 If Deja.Contains(f) Then Continue For
                 Deja.Add(f)
                 Dim r As DialogResult = If(Reponses.Count > 0, Reponses.Dequeue, DialogResult.Cancel)
-                f.BeginInvoke(Sub() f.DialogResult = r)
+                f.BeginInvoke(Sub() Donner(f, r))
             End SyncLock
         Next
+    End Sub
+
+    Private Sub Donner(f As Form, r As DialogResult)
+        If Avant_de_repondre IsNot Nothing Then Avant_de_repondre(f)
+        ' Mono's file dialog returns OK only through its own Open/Save button, which takes the preset FileName.
+        If r = DialogResult.OK AndAlso f.GetType.DeclaringType Is GetType(CommonDialog) AndAlso
+           TypeOf f.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f) Is FileDialog Then
+            CType(f.AcceptButton, Button).PerformClick()
+        Else
+            f.DialogResult = r
+        End If
     End Sub
 
     ''' <summary>The last line written to the main window's log.</summary>
