@@ -138,7 +138,7 @@ Partial Public Class Class_Attributs
                         Try
                             ' The colour text is stored upper-cased. The empty Catch absorbs the
                             ' NullReferenceException raised when the cell value is Nothing.
-                            DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value = DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper
+                            If DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value <> DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper Then DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value = DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper
                         Catch
                         End Try
                         If IsNumeric(str_Int_Color) = True Then
@@ -203,7 +203,7 @@ Partial Public Class Class_Attributs
                         Dim class_attribut As New Class_Attributs
                         Dim str_Int_Color As String = Color_Index(DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value)
                         Try
-                            DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value = DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper
+                            If DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value <> DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper Then DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value = DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper
                         Catch
                         End Try
                         If IsNumeric(str_Int_Color) = True Then
@@ -260,7 +260,7 @@ Partial Public Class Class_Attributs
                         Dim class_texte As New Class_Attributs
                         Dim str_Int_Color As String = Color_Index(DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value)
                         Try
-                            DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value = DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper
+                            If DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value <> DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper Then DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value = DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper
                         Catch
                         End Try
                         If IsNumeric(str_Int_Color) = True Then
@@ -320,7 +320,7 @@ Partial Public Class Class_Attributs
                         Dim class_texte As New Class_Attributs
                         Dim str_Int_Color As String = Color_Index(DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value)
                         Try
-                            DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value = DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper
+                            If DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value <> DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper Then DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value = DataGridView_Attributs.Item("DRANERO-COULEUR", Int_Row).Value.ToString.ToUpper
                         Catch
                         End Try
                         If IsNumeric(str_Int_Color) = True Then

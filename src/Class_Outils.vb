@@ -979,7 +979,6 @@ Public Class Class_Outils
                 Datagridview(I, int_row1).Value = Datagridview(I, int_row2).Value
             Next
             'et maintenant on redepose la ligne temp dans la ligne2
-            Datagridview.Rows.Add()
             For I = 0 To Datagridview.ColumnCount - 1
                 Datagridview(I, int_row2).Value = Datagridview(I, int_ligne_temp).Value
             Next

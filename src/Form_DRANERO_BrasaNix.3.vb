@@ -24,15 +24,15 @@ Partial Public Class Form_DRANERO_BrasaNix
          End If
 
 
-         ' The length before the append is where the new line starts. The line break counts as one
-         ' character in the box, so Length + 1 selects the break and the text. Example: 10
-         ' characters plus "abc" selects positions 10 to 13.
+         ' The length before the append is where the new line starts; everything appended after it
+         ' (the line break and the text) is selected. Example: 10 characters plus "abc" selects
+         ' positions 10 to 13.
          Dim Long_caractere_max As Integer
          Long_caractere_max = RichTextBox_Info_Commande_1.Text.Length
          RichTextBox_Info_Commande_1.AppendText(vbNewLine & Str_texte_a_ajouter)
 
          RichTextBox_Info_Commande_1.SelectionStart = Long_caractere_max
-         RichTextBox_Info_Commande_1.SelectionLength = Str_texte_a_ajouter.Length + 1
+         RichTextBox_Info_Commande_1.SelectionLength = RichTextBox_Info_Commande_1.TextLength - Long_caractere_max
          ' Past 400000 characters the display is switched off for later calls; the current line is
          ' still shown and coloured.
          If Long_caractere_max > 400000 Then NePasAfficherLToolStripMenuItem.Checked = True
@@ -52,7 +52,7 @@ Partial Public Class Form_DRANERO_BrasaNix
          RichTextBox_Externe.AppendText(vbNewLine & Str_texte_a_ajouter)
 
          RichTextBox_Externe.SelectionStart = Long_caractere_max
-         RichTextBox_Externe.SelectionLength = Str_texte_a_ajouter.Length + 1
+         RichTextBox_Externe.SelectionLength = RichTextBox_Externe.TextLength - Long_caractere_max
          If Long_caractere_max > 400000 Then NePasAfficherLToolStripMenuItem.Checked = True
 
          If Type_Couleur = Type_Couleur_texte.Noir Then RichTextBox_Externe.SelectionColor = Color.Black
@@ -456,13 +456,13 @@ Partial Public Class Form_DRANERO_BrasaNix
 
    Private Sub Reset_variable()
       For i = 0 To DataGridView_les_variables.Rows.Count - 2
-         DataGridView_les_variables.Item("Column_Valeur", i).Value = DataGridView_les_variables.Item("Column_Valeur_Save", i).Value
+         DataGridView_les_variables.Item("Column_Valeur", i).Value = DataGridView_les_variables.Item("Column_Valeur_SAVE", i).Value
       Next
    End Sub
 
    Private Sub Save_variable()
       For i = 0 To DataGridView_les_variables.Rows.Count - 2
-         DataGridView_les_variables.Item("Column_Valeur_Save", i).Value = DataGridView_les_variables.Item("Column_Valeur", i).Value
+         DataGridView_les_variables.Item("Column_Valeur_SAVE", i).Value = DataGridView_les_variables.Item("Column_Valeur", i).Value
       Next
    End Sub
 

@@ -410,7 +410,7 @@ Partial Public Class Form_DRANERO_BrasaNix
         Dim str As String = TreeView_Path.SelectedNode.Text
         ' The "\" node filters every row. Any other node only filters rows whose path column
         ' equals that node's text, and the other rows keep their current visibility.
-        If str = "\" Then
+        If str.StartsWith("\") Then
             Dim str_find As String = ToolStripTextBox_rechercher.Text.ToUpper
             Dim i As Integer
             For i = 0 To DataGridView_traitement_a_effectuer.Rows.Count - 1

@@ -49,7 +49,7 @@ Partial Public Class Form_DRANERO_BrasaNix
     ''' </summary>
     Private Sub Visiblite_plugin_suivant_treeview_path(Str_Name_path As String)
 
-        If Str_Name_path = "\" Then
+        If Str_Name_path.StartsWith("\") Then
             For w = 0 To DataGridView_traitement_a_effectuer.Rows.Count - 1
                 DataGridView_traitement_a_effectuer.Rows(w).Visible = True
             Next

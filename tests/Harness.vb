@@ -49,9 +49,6 @@ Public Module Harness
         Catch
             Exit Sub
         End Try
-        SyncLock Reponses
-            Deja.RemoveWhere(Function(f) Not f.Visible) ' a box shown again (file dialogs are reused) is answered again
-        End SyncLock
         For Each f In Modales
             SyncLock Reponses
                 If Deja.Contains(f) Then Continue For
@@ -63,6 +60,12 @@ Public Module Harness
     End Sub
 
     Private Sub Donner(f As Form, r As DialogResult)
+        ' A box shown again once closed (file dialogs are reused) is answered again.
+        AddHandler f.FormClosed, Sub()
+                                     SyncLock Reponses
+                                         Deja.Remove(f)
+                                     End SyncLock
+                                 End Sub
         If Avant_de_repondre IsNot Nothing Then Avant_de_repondre(f)
         ' Mono's file dialog returns OK only through its own Open/Save button, which takes the preset FileName.
         If r = DialogResult.OK AndAlso f.GetType.DeclaringType Is GetType(CommonDialog) AndAlso
