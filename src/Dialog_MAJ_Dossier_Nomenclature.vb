@@ -69,6 +69,9 @@ Public Class Dialog_MAJ_Dossier_Nomenclature
             Try
                 My_Class_DRANERO_Nomenclature.Creer_nomenclature_suivant_BD(BD, Parametres, False)
                 My_Class_DRANERO_Nomenclature.Generer_Dossier_Nomenclature(Nomenclature, Str_fichier)
+            Catch ex As System.ComponentModel.Win32Exception
+                ' Raised by the final opening of the saved dossier where no program opens DWG files.
+                Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture du dossier impossible : " & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
             Catch ex As Exception
                 Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - " & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
                 Return False
