@@ -69,7 +69,7 @@ Partial Class Dialog_Nœud_Sort_Gauche_droite_bas_haut
         Me.Label_BD.AutoSize = True
         Me.Label_BD.Location = New System.Drawing.Point(12, 12)
         Me.Label_BD.Name = "Label_BD"
-        Me.Label_BD.Text = "Base de données à trier (colonnes DRANERO-POSITION_X et DRANERO-POSITION_Y)"
+        Me.Label_BD.Text = "Base de données à trier (colonnes DRANERO-POSITION_X / _Y)"
         '
         'ComboBox_BD
         '

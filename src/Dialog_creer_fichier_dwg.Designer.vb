@@ -84,7 +84,7 @@ Partial Class Dialog_creer_fichier_dwg
         Me.Label_fichier.AutoSize = True
         Me.Label_fichier.Location = New System.Drawing.Point(12, 60)
         Me.Label_fichier.Name = "Label_fichier"
-        Me.Label_fichier.Text = "Nouveau fichier DWG (vide = fenêtre d'enregistrement, #VARIABLES# acceptées)"
+        Me.Label_fichier.Text = "Nouveau fichier DWG (vide = fenêtre de choix, #VARIABLES# acceptées)"
         '
         'TextBox_fichier
         '

@@ -50,6 +50,7 @@ Public Class Dialog_creer_fichier_dwg
                 Return False
             End Try
             Str_fichier = db.Filename
+            db.Dispose()
             If CheckBox_ouvrir_DWG2.Checked Then My_Class_DRANERO_Teigha.Open_DWG(Form_DRANERO_BrasaNix.DWG2, Str_fichier, Form_DRANERO_BrasaNix.lm2)
         End Using
         Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Fichier DWG créé : " & Str_fichier, Type_Couleur_texte.Vert)
