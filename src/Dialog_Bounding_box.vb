@@ -18,7 +18,7 @@ Public Class Dialog_Bounding_box
     End Sub
 
     Public Function Play() As Boolean
-        Dim BD As DataGridView = If(ComboBox_BD.Text = "BD 2", Form_DRANERO_BrasaNix.DataGridView_BD2, Form_DRANERO_BrasaNix.DataGridView_BD1)
+        Dim BD As DataGridView = BD_choisie(ComboBox_BD.Text)
         Dim Str_erreur As String = ""
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
             If Not (My_Class_DRANERO_Teigha.Verification_presence_colonne(BD, "DRANERO-HANDLE") And My_Class_DRANERO_Teigha.Verification_presence_colonne(BD, "DRANERO-DWG")) Then

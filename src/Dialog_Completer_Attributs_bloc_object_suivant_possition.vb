@@ -26,8 +26,8 @@ Public Class Dialog_Completer_Attributs_bloc_object_suivant_possition
     End Sub
 
     Public Function Play() As Boolean
-        Dim DWG As Database = If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
-        Dim BD As DataGridView = If(ComboBox_BD.Text = "BD 2", Form_DRANERO_BrasaNix.DataGridView_BD2, Form_DRANERO_BrasaNix.DataGridView_BD1)
+        Dim DWG As Database = DWG_choisi(ComboBox_DWG.Text)
+        Dim BD As DataGridView = BD_choisie(ComboBox_BD.Text)
         Dim Str_erreur As String = ""
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
             If Not My_Class_DRANERO_Teigha.Verification_presence_colonne(BD, "DRANERO-POSITION_X") Then Str_erreur = "Aucun bloc importé dans " & ComboBox_BD.Text
@@ -57,7 +57,7 @@ Public Class Dialog_Completer_Attributs_bloc_object_suivant_possition
     Private Sub Lister_blocs()
         Dim Liste_cochee As New List(Of String)(CheckedListBox_liste_bloc.CheckedItems.Cast(Of String))
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
-            My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(CheckedListBox_liste_bloc, If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1))
+            My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(CheckedListBox_liste_bloc, DWG_choisi(ComboBox_DWG.Text))
         End Using
         For Each Str_bloc As String In Liste_cochee
             If Not CheckedListBox_liste_bloc.Items.Contains(Str_bloc) Then CheckedListBox_liste_bloc.Items.Add(Str_bloc)

@@ -19,7 +19,7 @@ Public Class Dialog_Creer_calque
     End Sub
 
     Public Function Play() As Boolean
-        Dim DWG As Teigha.DatabaseServices.Database = If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
+        Dim DWG As Teigha.DatabaseServices.Database = DWG_choisi(ComboBox_DWG.Text)
         Dim Str_nom_calque As String = Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(TextBox_nom_calque.Text).Trim
         Dim Str_erreur As String = ""
         If Str_nom_calque = "" Then Str_erreur = "Nom du calque vide"

@@ -21,8 +21,8 @@ Public Class Dialog_Importer_information_dynamiques
     End Sub
 
     Public Function Play() As Boolean
-        Dim DWG As Database = If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
-        Dim BD As DataGridView = If(ComboBox_BD.Text = "BD 2", Form_DRANERO_BrasaNix.DataGridView_BD2, Form_DRANERO_BrasaNix.DataGridView_BD1)
+        Dim DWG As Database = DWG_choisi(ComboBox_DWG.Text)
+        Dim BD As DataGridView = BD_choisie(ComboBox_BD.Text)
         Dim Str_erreur As String = ""
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
             If Not My_Class_DRANERO_Teigha.Verification_presence_colonne(BD, "DRANERO-NOM_BLOC") Then Str_erreur = "Aucun bloc présent dans " & ComboBox_BD.Text

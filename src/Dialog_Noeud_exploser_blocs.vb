@@ -27,7 +27,7 @@ Public Class Dialog_Noeud_exploser_blocs
     End Sub
 
     Private Function DWG() As Database
-        Return If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
+        Return DWG_choisi(ComboBox_DWG.Text)
     End Function
 
     Public Function Play() As Boolean

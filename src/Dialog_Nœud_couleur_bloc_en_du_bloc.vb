@@ -28,7 +28,7 @@ Public Class Dialog_Nœud_couleur_bloc_en_du_bloc
     End Sub
 
     Private Function DWG() As Database
-        Return If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
+        Return DWG_choisi(ComboBox_DWG.Text)
     End Function
 
     Public Function Play() As Boolean

@@ -24,7 +24,7 @@ Public Class Dialog_Nœud_importer_textes_espace_model
     End Sub
 
     Public Function Play() As Boolean
-        Dim DWG As Database = If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
+        Dim DWG As Database = DWG_choisi(ComboBox_DWG.Text)
         If DWG Is Nothing Then
             Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - Aucun fichier " & ComboBox_DWG.Text & " ouvert", Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
             Return False
@@ -32,7 +32,7 @@ Public Class Dialog_Nœud_importer_textes_espace_model
         Dim Str_texte As String = Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(TextBox_texte.Text).Replace("*", "")
         Dim Str_calque As String = Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(TextBox_calque.Text)
 
-        Dim BD As DataGridView = If(ComboBox_BD.Text = "BD 2", Form_DRANERO_BrasaNix.DataGridView_BD2, Form_DRANERO_BrasaNix.DataGridView_BD1)
+        Dim BD As DataGridView = BD_choisie(ComboBox_BD.Text)
         Dim Int_lignes As Integer = BD.Rows.Count
         Dim Bool_importation As Boolean = Form_DRANERO_BrasaNix.Bool_en_cours_d_importation
         Form_DRANERO_BrasaNix.Bool_en_cours_d_importation = True
@@ -49,7 +49,7 @@ Public Class Dialog_Nœud_importer_textes_espace_model
     Private Sub Lister_calques()
         ListBox_calques.Items.Clear()
         Using My_Class_Attributs As New Class_Attributs
-            My_Class_Attributs.Liste_les_layer_LISTBOX(If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1), ListBox_calques)
+            My_Class_Attributs.Liste_les_layer_LISTBOX(DWG_choisi(ComboBox_DWG.Text), ListBox_calques)
         End Using
     End Sub
 

@@ -28,7 +28,7 @@ Public Class Dialog_Nœud_les_blocs
     End Sub
 
     Public Function Play() As Boolean
-        Dim DWG As Database = If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
+        Dim DWG As Database = DWG_choisi(ComboBox_DWG.Text)
         If DWG Is Nothing Then
             Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - Aucun fichier " & ComboBox_DWG.Text & " ouvert", Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
             Return False
@@ -43,7 +43,7 @@ Public Class Dialog_Nœud_les_blocs
             Return False
         End If
 
-        Dim BD As DataGridView = If(ComboBox_BD.Text = "BD 2", Form_DRANERO_BrasaNix.DataGridView_BD2, Form_DRANERO_BrasaNix.DataGridView_BD1)
+        Dim BD As DataGridView = BD_choisie(ComboBox_BD.Text)
         Dim Int_lignes As Integer = BD.Rows.Count
         Dim Bool_importation As Boolean = Form_DRANERO_BrasaNix.Bool_en_cours_d_importation
         Form_DRANERO_BrasaNix.Bool_en_cours_d_importation = True
@@ -82,7 +82,7 @@ Public Class Dialog_Nœud_les_blocs
     Private Sub Lister_blocs()
         Dim Liste_cochee As New List(Of String)(CheckedListBox_liste_bloc.CheckedItems.Cast(Of String))
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
-            My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(CheckedListBox_liste_bloc, If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1))
+            My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(CheckedListBox_liste_bloc, DWG_choisi(ComboBox_DWG.Text))
         End Using
         For Each Str_bloc As String In Liste_cochee
             If Not CheckedListBox_liste_bloc.Items.Contains(Str_bloc) Then CheckedListBox_liste_bloc.Items.Add(Str_bloc)

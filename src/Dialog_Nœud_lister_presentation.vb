@@ -20,13 +20,13 @@ Public Class Dialog_Nœud_lister_presentation
     End Sub
 
     Public Function Play() As Boolean
-        Dim DWG As Database = If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
+        Dim DWG As Database = DWG_choisi(ComboBox_DWG.Text)
         If DWG Is Nothing Then
             Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - Aucun fichier " & ComboBox_DWG.Text & " ouvert", Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
             Return False
         End If
 
-        Dim BD As DataGridView = If(ComboBox_BD.Text = "BD 2", Form_DRANERO_BrasaNix.DataGridView_BD2, Form_DRANERO_BrasaNix.DataGridView_BD1)
+        Dim BD As DataGridView = BD_choisie(ComboBox_BD.Text)
         Dim Int_lignes As Integer = BD.Rows.Count
         Dim Bool_importation As Boolean = Form_DRANERO_BrasaNix.Bool_en_cours_d_importation
         Form_DRANERO_BrasaNix.Bool_en_cours_d_importation = True

@@ -18,7 +18,7 @@ Public Class Dialog_Verifier_doublon_bloc
     End Sub
 
     Public Function Play() As Boolean
-        Dim DWG As Database = If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
+        Dim DWG As Database = DWG_choisi(ComboBox_DWG.Text)
         If DWG Is Nothing Then
             Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - Aucun fichier " & ComboBox_DWG.Text & " ouvert", Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
             Return False

@@ -21,7 +21,7 @@ Public Class Dialog_Version_DWG
     End Sub
 
     Public Function Play() As Boolean
-        Dim DWG As Database = If(ComboBox_DWG.Text = "DWG 2", Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DWG1)
+        Dim DWG As Database = DWG_choisi(ComboBox_DWG.Text)
         Dim Version As DwgVersion
         Dim Str_erreur As String = ""
         Dim Str_fichier As String = Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(TextBox_fichier.Text)
