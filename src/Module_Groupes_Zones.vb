@@ -1,7 +1,7 @@
 Imports Teigha.DatabaseServices
 
 ''' <summary>
-''' Shared by the node dialogs of "LES GROUPES" and "ZONES DWG": the drawing and grid named by their ComboBoxes,
+''' Shared by the node dialogs: the drawing and grid named by their "DWG 1/2" and "BD 1/2" ComboBoxes,
 ''' the checks made before Play and the block / attribute / column pickers.
 ''' </summary>
 Module Module_Groupes_Zones
