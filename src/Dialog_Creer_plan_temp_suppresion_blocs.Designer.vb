@@ -23,6 +23,11 @@ Partial Class Dialog_Creer_plan_temp_suppresion_blocs
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.Label_liste_bloc = New System.Windows.Forms.Label()
+        Me.CheckedListBox_liste_bloc = New System.Windows.Forms.CheckedListBox()
+        Me.Label_nom_fichier = New System.Windows.Forms.Label()
+        Me.TextBox_nom_fichier = New System.Windows.Forms.TextBox()
+        Me.CheckBox_ouvrir_DWG2 = New System.Windows.Forms.CheckBox()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -34,7 +39,7 @@ Partial Class Dialog_Creer_plan_temp_suppresion_blocs
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 18)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 249)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -59,7 +64,46 @@ Partial Class Dialog_Creer_plan_temp_suppresion_blocs
         Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "Annuler"
-
+        '
+        'Label_liste_bloc
+        '
+        Me.Label_liste_bloc.AutoSize = True
+        Me.Label_liste_bloc.Location = New System.Drawing.Point(12, 12)
+        Me.Label_liste_bloc.Name = "Label_liste_bloc"
+        Me.Label_liste_bloc.TabIndex = 1
+        Me.Label_liste_bloc.Text = "Blocs à supprimer du plan temporaire :"
+        '
+        'CheckedListBox_liste_bloc
+        '
+        Me.CheckedListBox_liste_bloc.Location = New System.Drawing.Point(12, 30)
+        Me.CheckedListBox_liste_bloc.Name = "CheckedListBox_liste_bloc"
+        Me.CheckedListBox_liste_bloc.Size = New System.Drawing.Size(418, 154)
+        Me.CheckedListBox_liste_bloc.TabIndex = 2
+        Me.CheckedListBox_liste_bloc.CheckOnClick = True
+        '
+        'Label_nom_fichier
+        '
+        Me.Label_nom_fichier.AutoSize = True
+        Me.Label_nom_fichier.Location = New System.Drawing.Point(12, 195)
+        Me.Label_nom_fichier.Name = "Label_nom_fichier"
+        Me.Label_nom_fichier.TabIndex = 3
+        Me.Label_nom_fichier.Text = "Nom du plan temporaire :"
+        '
+        'TextBox_nom_fichier
+        '
+        Me.TextBox_nom_fichier.Location = New System.Drawing.Point(160, 192)
+        Me.TextBox_nom_fichier.Name = "TextBox_nom_fichier"
+        Me.TextBox_nom_fichier.Size = New System.Drawing.Size(270, 20)
+        Me.TextBox_nom_fichier.TabIndex = 4
+        Me.TextBox_nom_fichier.Text = "PLAN-TEMP"
+        '
+        'CheckBox_ouvrir_DWG2
+        '
+        Me.CheckBox_ouvrir_DWG2.Location = New System.Drawing.Point(12, 219)
+        Me.CheckBox_ouvrir_DWG2.Name = "CheckBox_ouvrir_DWG2"
+        Me.CheckBox_ouvrir_DWG2.Size = New System.Drawing.Size(418, 21)
+        Me.CheckBox_ouvrir_DWG2.TabIndex = 5
+        Me.CheckBox_ouvrir_DWG2.Text = "Ouvrir le plan temporaire en DWG 2"
         '
         'Dialog_Creer_plan_temp_suppresion_blocs
         '
@@ -67,8 +111,12 @@ Partial Class Dialog_Creer_plan_temp_suppresion_blocs
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(446, 59)
-
+        Me.ClientSize = New System.Drawing.Size(446, 290)
+        Me.Controls.Add(Me.Label_liste_bloc)
+        Me.Controls.Add(Me.CheckedListBox_liste_bloc)
+        Me.Controls.Add(Me.Label_nom_fichier)
+        Me.Controls.Add(Me.TextBox_nom_fichier)
+        Me.Controls.Add(Me.CheckBox_ouvrir_DWG2)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -85,5 +133,9 @@ Partial Class Dialog_Creer_plan_temp_suppresion_blocs
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
-
+    Friend WithEvents Label_liste_bloc As System.Windows.Forms.Label
+    Friend WithEvents CheckedListBox_liste_bloc As System.Windows.Forms.CheckedListBox
+    Friend WithEvents Label_nom_fichier As System.Windows.Forms.Label
+    Friend WithEvents TextBox_nom_fichier As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox_ouvrir_DWG2 As System.Windows.Forms.CheckBox
 End Class

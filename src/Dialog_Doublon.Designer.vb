@@ -23,6 +23,14 @@ Partial Class Dialog_Doublon
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.RadioButton_blocs_superposes = New System.Windows.Forms.RadioButton()
+        Me.Label_DWG = New System.Windows.Forms.Label()
+        Me.ComboBox_DWG = New System.Windows.Forms.ComboBox()
+        Me.RadioButton_valeurs = New System.Windows.Forms.RadioButton()
+        Me.Label_BD = New System.Windows.Forms.Label()
+        Me.ComboBox_BD = New System.Windows.Forms.ComboBox()
+        Me.Label_Colonne = New System.Windows.Forms.Label()
+        Me.ComboBox_Colonne = New System.Windows.Forms.ComboBox()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -34,7 +42,7 @@ Partial Class Dialog_Doublon
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 18)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 149)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -59,7 +67,72 @@ Partial Class Dialog_Doublon
         Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "Annuler"
-
+        '
+        'RadioButton_blocs_superposes
+        '
+        Me.RadioButton_blocs_superposes.Location = New System.Drawing.Point(12, 12)
+        Me.RadioButton_blocs_superposes.Name = "RadioButton_blocs_superposes"
+        Me.RadioButton_blocs_superposes.Size = New System.Drawing.Size(418, 21)
+        Me.RadioButton_blocs_superposes.TabIndex = 1
+        Me.RadioButton_blocs_superposes.Text = "Blocs superposés dans le plan"
+        Me.RadioButton_blocs_superposes.Checked = True
+        '
+        'Label_DWG
+        '
+        Me.Label_DWG.AutoSize = True
+        Me.Label_DWG.Location = New System.Drawing.Point(30, 42)
+        Me.Label_DWG.Name = "Label_DWG"
+        Me.Label_DWG.TabIndex = 2
+        Me.Label_DWG.Text = "Plan :"
+        '
+        'ComboBox_DWG
+        '
+        Me.ComboBox_DWG.Location = New System.Drawing.Point(160, 39)
+        Me.ComboBox_DWG.Name = "ComboBox_DWG"
+        Me.ComboBox_DWG.Size = New System.Drawing.Size(270, 21)
+        Me.ComboBox_DWG.TabIndex = 3
+        Me.ComboBox_DWG.Items.AddRange(New Object() {"DWG 1", "DWG 2"})
+        Me.ComboBox_DWG.Text = "DWG 1"
+        '
+        'RadioButton_valeurs
+        '
+        Me.RadioButton_valeurs.Location = New System.Drawing.Point(12, 70)
+        Me.RadioButton_valeurs.Name = "RadioButton_valeurs"
+        Me.RadioButton_valeurs.Size = New System.Drawing.Size(418, 21)
+        Me.RadioButton_valeurs.TabIndex = 4
+        Me.RadioButton_valeurs.Text = "Valeurs en double dans une colonne"
+        '
+        'Label_BD
+        '
+        Me.Label_BD.AutoSize = True
+        Me.Label_BD.Location = New System.Drawing.Point(30, 100)
+        Me.Label_BD.Name = "Label_BD"
+        Me.Label_BD.TabIndex = 5
+        Me.Label_BD.Text = "Tableau :"
+        '
+        'ComboBox_BD
+        '
+        Me.ComboBox_BD.Location = New System.Drawing.Point(160, 97)
+        Me.ComboBox_BD.Name = "ComboBox_BD"
+        Me.ComboBox_BD.Size = New System.Drawing.Size(270, 21)
+        Me.ComboBox_BD.TabIndex = 6
+        Me.ComboBox_BD.Items.AddRange(New Object() {"BD 1", "BD 2"})
+        Me.ComboBox_BD.Text = "BD 1"
+        '
+        'Label_Colonne
+        '
+        Me.Label_Colonne.AutoSize = True
+        Me.Label_Colonne.Location = New System.Drawing.Point(30, 127)
+        Me.Label_Colonne.Name = "Label_Colonne"
+        Me.Label_Colonne.TabIndex = 7
+        Me.Label_Colonne.Text = "Colonne :"
+        '
+        'ComboBox_Colonne
+        '
+        Me.ComboBox_Colonne.Location = New System.Drawing.Point(160, 124)
+        Me.ComboBox_Colonne.Name = "ComboBox_Colonne"
+        Me.ComboBox_Colonne.Size = New System.Drawing.Size(270, 21)
+        Me.ComboBox_Colonne.TabIndex = 8
         '
         'Dialog_Doublon
         '
@@ -67,8 +140,15 @@ Partial Class Dialog_Doublon
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(446, 59)
-
+        Me.ClientSize = New System.Drawing.Size(446, 190)
+        Me.Controls.Add(Me.RadioButton_blocs_superposes)
+        Me.Controls.Add(Me.Label_DWG)
+        Me.Controls.Add(Me.ComboBox_DWG)
+        Me.Controls.Add(Me.RadioButton_valeurs)
+        Me.Controls.Add(Me.Label_BD)
+        Me.Controls.Add(Me.ComboBox_BD)
+        Me.Controls.Add(Me.Label_Colonne)
+        Me.Controls.Add(Me.ComboBox_Colonne)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -85,5 +165,12 @@ Partial Class Dialog_Doublon
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
-
+    Friend WithEvents RadioButton_blocs_superposes As System.Windows.Forms.RadioButton
+    Friend WithEvents Label_DWG As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_DWG As System.Windows.Forms.ComboBox
+    Friend WithEvents RadioButton_valeurs As System.Windows.Forms.RadioButton
+    Friend WithEvents Label_BD As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_BD As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Colonne As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_Colonne As System.Windows.Forms.ComboBox
 End Class

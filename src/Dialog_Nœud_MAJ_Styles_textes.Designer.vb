@@ -23,6 +23,9 @@ Partial Class Dialog_Nœud_MAJ_Styles_textes
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.Label_DWG = New System.Windows.Forms.Label()
+        Me.ComboBox_DWG = New System.Windows.Forms.ComboBox()
+        Me.Label_info = New System.Windows.Forms.Label()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -34,7 +37,7 @@ Partial Class Dialog_Nœud_MAJ_Styles_textes
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 18)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 69)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -59,7 +62,31 @@ Partial Class Dialog_Nœud_MAJ_Styles_textes
         Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "Annuler"
-
+        '
+        'Label_DWG
+        '
+        Me.Label_DWG.AutoSize = True
+        Me.Label_DWG.Location = New System.Drawing.Point(12, 15)
+        Me.Label_DWG.Name = "Label_DWG"
+        Me.Label_DWG.TabIndex = 1
+        Me.Label_DWG.Text = "Plan à traiter :"
+        '
+        'ComboBox_DWG
+        '
+        Me.ComboBox_DWG.Location = New System.Drawing.Point(160, 12)
+        Me.ComboBox_DWG.Name = "ComboBox_DWG"
+        Me.ComboBox_DWG.Size = New System.Drawing.Size(200, 21)
+        Me.ComboBox_DWG.TabIndex = 2
+        Me.ComboBox_DWG.Items.AddRange(New Object() {"DWG 1", "DWG 2"})
+        Me.ComboBox_DWG.Text = "DWG 1"
+        '
+        'Label_info
+        '
+        Me.Label_info.AutoSize = True
+        Me.Label_info.Location = New System.Drawing.Point(12, 45)
+        Me.Label_info.Name = "Label_info"
+        Me.Label_info.TabIndex = 3
+        Me.Label_info.Text = "La police de chaque style de texte devient arial.ttf"
         '
         'Dialog_Nœud_MAJ_Styles_textes
         '
@@ -67,8 +94,10 @@ Partial Class Dialog_Nœud_MAJ_Styles_textes
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(446, 59)
-
+        Me.ClientSize = New System.Drawing.Size(446, 110)
+        Me.Controls.Add(Me.Label_DWG)
+        Me.Controls.Add(Me.ComboBox_DWG)
+        Me.Controls.Add(Me.Label_info)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -85,5 +114,7 @@ Partial Class Dialog_Nœud_MAJ_Styles_textes
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
-
+    Friend WithEvents Label_DWG As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_DWG As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_info As System.Windows.Forms.Label
 End Class

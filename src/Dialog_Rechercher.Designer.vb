@@ -23,6 +23,16 @@ Partial Class Dialog_Rechercher
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
+        Me.Label_texte = New System.Windows.Forms.Label()
+        Me.TextBox_texte_rechercher = New System.Windows.Forms.TextBox()
+        Me.Label_calque = New System.Windows.Forms.Label()
+        Me.TextBox_calque = New System.Windows.Forms.TextBox()
+        Me.Label_DWG = New System.Windows.Forms.Label()
+        Me.ComboBox_DWG = New System.Windows.Forms.ComboBox()
+        Me.Label_BD = New System.Windows.Forms.Label()
+        Me.ComboBox_BD = New System.Windows.Forms.ComboBox()
+        Me.CheckBox_espace_papier = New System.Windows.Forms.CheckBox()
+        Me.CheckBox_blocs = New System.Windows.Forms.CheckBox()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -34,7 +44,7 @@ Partial Class Dialog_Rechercher
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 18)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 179)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -59,7 +69,86 @@ Partial Class Dialog_Rechercher
         Me.Cancel_Button.Size = New System.Drawing.Size(67, 23)
         Me.Cancel_Button.TabIndex = 1
         Me.Cancel_Button.Text = "Annuler"
-
+        '
+        'Label_texte
+        '
+        Me.Label_texte.AutoSize = True
+        Me.Label_texte.Location = New System.Drawing.Point(12, 15)
+        Me.Label_texte.Name = "Label_texte"
+        Me.Label_texte.TabIndex = 1
+        Me.Label_texte.Text = "Texte à rechercher :"
+        '
+        'TextBox_texte_rechercher
+        '
+        Me.TextBox_texte_rechercher.Location = New System.Drawing.Point(160, 12)
+        Me.TextBox_texte_rechercher.Name = "TextBox_texte_rechercher"
+        Me.TextBox_texte_rechercher.Size = New System.Drawing.Size(270, 20)
+        Me.TextBox_texte_rechercher.TabIndex = 2
+        '
+        'Label_calque
+        '
+        Me.Label_calque.AutoSize = True
+        Me.Label_calque.Location = New System.Drawing.Point(12, 42)
+        Me.Label_calque.Name = "Label_calque"
+        Me.Label_calque.TabIndex = 3
+        Me.Label_calque.Text = "Calque contenant (vide = tous) :"
+        '
+        'TextBox_calque
+        '
+        Me.TextBox_calque.Location = New System.Drawing.Point(200, 39)
+        Me.TextBox_calque.Name = "TextBox_calque"
+        Me.TextBox_calque.Size = New System.Drawing.Size(230, 20)
+        Me.TextBox_calque.TabIndex = 4
+        '
+        'Label_DWG
+        '
+        Me.Label_DWG.AutoSize = True
+        Me.Label_DWG.Location = New System.Drawing.Point(12, 69)
+        Me.Label_DWG.Name = "Label_DWG"
+        Me.Label_DWG.TabIndex = 5
+        Me.Label_DWG.Text = "Plan :"
+        '
+        'ComboBox_DWG
+        '
+        Me.ComboBox_DWG.Location = New System.Drawing.Point(160, 66)
+        Me.ComboBox_DWG.Name = "ComboBox_DWG"
+        Me.ComboBox_DWG.Size = New System.Drawing.Size(270, 21)
+        Me.ComboBox_DWG.TabIndex = 6
+        Me.ComboBox_DWG.Items.AddRange(New Object() {"DWG 1", "DWG 2"})
+        Me.ComboBox_DWG.Text = "DWG 1"
+        '
+        'Label_BD
+        '
+        Me.Label_BD.AutoSize = True
+        Me.Label_BD.Location = New System.Drawing.Point(12, 96)
+        Me.Label_BD.Name = "Label_BD"
+        Me.Label_BD.TabIndex = 7
+        Me.Label_BD.Text = "Résultats dans :"
+        '
+        'ComboBox_BD
+        '
+        Me.ComboBox_BD.Location = New System.Drawing.Point(160, 93)
+        Me.ComboBox_BD.Name = "ComboBox_BD"
+        Me.ComboBox_BD.Size = New System.Drawing.Size(270, 21)
+        Me.ComboBox_BD.TabIndex = 8
+        Me.ComboBox_BD.Items.AddRange(New Object() {"BD 1", "BD 2"})
+        Me.ComboBox_BD.Text = "BD 1"
+        '
+        'CheckBox_espace_papier
+        '
+        Me.CheckBox_espace_papier.Location = New System.Drawing.Point(12, 123)
+        Me.CheckBox_espace_papier.Name = "CheckBox_espace_papier"
+        Me.CheckBox_espace_papier.Size = New System.Drawing.Size(418, 21)
+        Me.CheckBox_espace_papier.TabIndex = 9
+        Me.CheckBox_espace_papier.Text = "Rechercher aussi dans l'espace papier"
+        '
+        'CheckBox_blocs
+        '
+        Me.CheckBox_blocs.Location = New System.Drawing.Point(12, 147)
+        Me.CheckBox_blocs.Name = "CheckBox_blocs"
+        Me.CheckBox_blocs.Size = New System.Drawing.Size(418, 21)
+        Me.CheckBox_blocs.TabIndex = 10
+        Me.CheckBox_blocs.Text = "Lister les blocs dont la définition contient ce texte"
         '
         'Dialog_Rechercher
         '
@@ -67,8 +156,17 @@ Partial Class Dialog_Rechercher
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(446, 59)
-
+        Me.ClientSize = New System.Drawing.Size(446, 220)
+        Me.Controls.Add(Me.Label_texte)
+        Me.Controls.Add(Me.TextBox_texte_rechercher)
+        Me.Controls.Add(Me.Label_calque)
+        Me.Controls.Add(Me.TextBox_calque)
+        Me.Controls.Add(Me.Label_DWG)
+        Me.Controls.Add(Me.ComboBox_DWG)
+        Me.Controls.Add(Me.Label_BD)
+        Me.Controls.Add(Me.ComboBox_BD)
+        Me.Controls.Add(Me.CheckBox_espace_papier)
+        Me.Controls.Add(Me.CheckBox_blocs)
         Me.Controls.Add(Me.TableLayoutPanel1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -85,5 +183,14 @@ Partial Class Dialog_Rechercher
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
-
+    Friend WithEvents Label_texte As System.Windows.Forms.Label
+    Friend WithEvents TextBox_texte_rechercher As System.Windows.Forms.TextBox
+    Friend WithEvents Label_calque As System.Windows.Forms.Label
+    Friend WithEvents TextBox_calque As System.Windows.Forms.TextBox
+    Friend WithEvents Label_DWG As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_DWG As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_BD As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_BD As System.Windows.Forms.ComboBox
+    Friend WithEvents CheckBox_espace_papier As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_blocs As System.Windows.Forms.CheckBox
 End Class
