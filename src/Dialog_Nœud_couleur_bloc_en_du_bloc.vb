@@ -36,22 +36,9 @@ Public Class Dialog_Nœud_couleur_bloc_en_du_bloc
             Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - Aucun fichier " & ComboBox_DWG.Text & " ouvert", Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
             Return False
         End If
-        Dim Liste_blocs As New CheckedListBox
+        Dim Liste_blocs As CheckedListBox = Liste_blocs_a_traiter(Me.Text, DWG(), CheckBox_tous_les_blocs.Checked, CheckedListBox_liste_bloc)
+        If Liste_blocs Is Nothing Then Return False
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
-            If CheckBox_tous_les_blocs.Checked Then
-                My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(Liste_blocs, DWG())
-                For i As Integer = 0 To Liste_blocs.Items.Count - 1
-                    Liste_blocs.SetItemChecked(i, True)
-                Next
-            Else
-                For Each Str_bloc As Object In CheckedListBox_liste_bloc.CheckedItems
-                    Liste_blocs.Items.Add(Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(Str_bloc.ToString), True)
-                Next
-            End If
-            If Liste_blocs.CheckedItems.Count = 0 Then
-                Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - Aucun bloc à traiter", Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
-                Return False
-            End If
             My_Class_DRANERO_Teigha.Bloc_passer_couleur_en_du_bloc(DWG(), Liste_blocs, CheckBox_garder_hachures.Checked)
         End Using
         Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " : " & Liste_blocs.CheckedItems.Count & " bloc(s) traité(s)", Form_DRANERO_BrasaNix.Type_Couleur_texte.Vert)
@@ -60,15 +47,7 @@ Public Class Dialog_Nœud_couleur_bloc_en_du_bloc
 
     ''' <summary>Lists the blocks of the chosen drawing, keeping checked the saved ones (even those it lacks).</summary>
     Private Sub Lister_blocs()
-        Dim Blocs_coches As List(Of String) = CheckedListBox_liste_bloc.CheckedItems.Cast(Of Object).Select(Function(o) o.ToString).ToList
-        Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
-            My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(CheckedListBox_liste_bloc, DWG())
-        End Using
-        For Each Str_bloc As String In Blocs_coches
-            Dim i As Integer = CheckedListBox_liste_bloc.Items.IndexOf(Str_bloc)
-            If i < 0 Then i = CheckedListBox_liste_bloc.Items.Add(Str_bloc)
-            CheckedListBox_liste_bloc.SetItemChecked(i, True)
-        Next
+        Lister_blocs_coches(DWG(), CheckedListBox_liste_bloc)
     End Sub
 
     Private Sub Dialog_Nœud_couleur_bloc_en_du_bloc_Load(sender As Object, e As EventArgs) Handles MyBase.Load

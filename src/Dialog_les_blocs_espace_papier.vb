@@ -53,14 +53,7 @@ Public Class Dialog_les_blocs_espace_papier
     ''' Lists the blocks of the chosen drawing, keeping the names already checked.
     ''' </summary>
     Private Sub Lister_blocs()
-        Dim Liste_cochee As New List(Of String)(CheckedListBox_liste_bloc.CheckedItems.Cast(Of String))
-        Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
-            My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(CheckedListBox_liste_bloc, DWG_choisi(ComboBox_DWG.Text))
-        End Using
-        For Each Str_bloc As String In Liste_cochee
-            If Not CheckedListBox_liste_bloc.Items.Contains(Str_bloc) Then CheckedListBox_liste_bloc.Items.Add(Str_bloc)
-            CheckedListBox_liste_bloc.SetItemChecked(CheckedListBox_liste_bloc.Items.IndexOf(Str_bloc), True)
-        Next
+        Lister_blocs_coches(DWG_choisi(ComboBox_DWG.Text), CheckedListBox_liste_bloc)
     End Sub
 
     Private Sub Dialog_les_blocs_espace_papier_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -78,6 +78,41 @@ Module Module_Groupes_Zones
         End Using
     End Sub
 
+    ''' <summary>Lists the blocks of the drawing in the list, keeping checked the ones checked before (even those it lacks).</summary>
+    Sub Lister_blocs_coches(ByVal DWG As Database, ByVal Liste As CheckedListBox)
+        Dim Liste_cochee As New List(Of String)(Liste.CheckedItems.Cast(Of Object).Select(Function(o) o.ToString))
+        Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
+            My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(Liste, DWG)
+        End Using
+        For Each Str_bloc As String In Liste_cochee
+            If Not Liste.Items.Contains(Str_bloc) Then Liste.Items.Add(Str_bloc)
+            Liste.SetItemChecked(Liste.Items.IndexOf(Str_bloc), True)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The blocks to work on, all checked: every block of the drawing when Bool_tous, else the checked ones of the
+    ''' list (#VARIABLES# replaced). Nothing, logged in red, when there is none.
+    ''' </summary>
+    Function Liste_blocs_a_traiter(ByVal Str_fonction As String, ByVal DWG As Database, ByVal Bool_tous As Boolean, ByVal Liste As CheckedListBox) As CheckedListBox
+        Dim Liste_blocs As New CheckedListBox
+        If Bool_tous Then
+            Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
+                My_Class_DRANERO_Teigha.Liste_Blocks_BD_dans_Checklistbox(Liste_blocs, DWG)
+            End Using
+            For i As Integer = 0 To Liste_blocs.Items.Count - 1
+                Liste_blocs.SetItemChecked(i, True)
+            Next
+        Else
+            For Each Str_bloc As Object In Liste.CheckedItems
+                Liste_blocs.Items.Add(Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(Str_bloc.ToString), True)
+            Next
+        End If
+        If Liste_blocs.CheckedItems.Count > 0 Then Return Liste_blocs
+        Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Str_fonction & " - Aucun bloc à traiter", Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
+        Return Nothing
+    End Function
+
     ''' <summary>Lists the attribute tags of a block of the drawing, keeping the text of the ComboBox.</summary>
     Sub Lister_attributs(ByVal DWG As Database, ByVal My_ComboBox As ComboBox, ByVal Str_bloc As String)
         If DWG Is Nothing Or Str_bloc = "" Or Str_bloc = "*" Then Exit Sub
