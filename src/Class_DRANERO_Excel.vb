@@ -117,13 +117,13 @@ Public Class Class_DRANERO_Excel
             Dim file_excel As String
             ' Rows with the same block name share one JPEG path, so a later row's image overwrites
             ' the earlier file.
-            file_excel = Path.GetDirectoryName(SaveFileDialog_Excel.FileName) & "\_DRANERO_Images\" & DataGridView_Nomenclature.Item("Column_Nom_Bloc", i).Value & ".jpg"
+            file_excel = Path.Combine(Path.GetDirectoryName(SaveFileDialog_Excel.FileName), "_DRANERO_Images", DataGridView_Nomenclature.Item("Column_Nom_Bloc", i).Value & ".jpg")
 
             'REDUCTION IMAGE TAILLE
             Dim Bitmap_save As Bitmap
 
             'ON SAVE DEJA dans la colonne cachée
-            Bitmap_save = DirectCast(DataGridView_Nomenclature.Item("Column_Image", i).Value, Bitmap)
+            Bitmap_save = DirectCast(DataGridView_Nomenclature.Item("Column_IMAGE", i).Value, Bitmap)
             ' The image is written to disk first because AddPicture only takes a file path.
             Bitmap_save.Save(file_excel, System.Drawing.Imaging.ImageFormat.Jpeg)
 

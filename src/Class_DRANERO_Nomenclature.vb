@@ -698,7 +698,7 @@ Public Class Class_DRANERO_Nomenclature
                 Str_Attributs_differencier = Datagridview_BD(Str_nom_colonne_differencier, int_Ligne).Value
                 ' Upper-casing makes differentiating values that differ only in case fall into the
                 ' same row.
-                Str_Attributs_differencier = Str_Attributs_differencier.ToUpper
+                Str_Attributs_differencier = UCase(Str_Attributs_differencier)
             End If
             '----------------------
 
@@ -1588,7 +1588,7 @@ Public Class Class_DRANERO_Nomenclature
             ' A cell property is passed to a ByRef parameter. After the call, Visual Basic writes
             ' the parameter's final value back into the cell's Value, and that is how the rendered
             ' bitmap reaches the grid.
-            Inserer_image_bloc_HDEVICE(DataGridView_Nomenclature("Column_Image", Ligne).Value, hdevice, db, Panel1, Str_handle_mise_a_jour_image, True, "", DataGridView_Nomenclature) 'actualisation taille
+            Inserer_image_bloc_HDEVICE(DataGridView_Nomenclature("Column_IMAGE", Ligne).Value, hdevice, db, Panel1, Str_handle_mise_a_jour_image, True, "", DataGridView_Nomenclature) 'actualisation taille
 
             int_Ligne_boucle += 1
             ' Row 0 is processed twice. After the first pass Ligne is set back to −1, and the flag
@@ -1942,7 +1942,7 @@ Public Class Class_DRANERO_Nomenclature
                 ' A preview saved earlier as <name>.jpg in _DRANERO_Images is reused. Only Teigha
                 ' exceptions are caught here, so other errors from loading the image reach the
                 ' caller.
-                Dim Str_path_file = IO.Path.GetDirectoryName(Form_DRANERO_BrasaNix.DWG1.Filename) & "\_DRANERO_Images\" & Str_Nom_bloc & ".jpg"
+                Dim Str_path_file = IO.Path.Combine(IO.Path.GetDirectoryName(Form_DRANERO_BrasaNix.DWG1.Filename), "_DRANERO_Images", Str_Nom_bloc & ".jpg")
                 If System.IO.File.Exists(Str_path_file) Then
                     Dim MyBitmap_image As New Bitmap(Str_path_file)
                     My_Dialog_Nomenclature_USER.DataGridView_Nomenclature("Column_IMAGE", int_number_row).Value = MyBitmap_image

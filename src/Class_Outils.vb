@@ -117,9 +117,9 @@ Public Class Class_Outils
                             ' after it.
                             For II = 0 To DataGridView_Nomenclature.RowCount - 1
                                 If Not ARRAY_Value_ID(I) = Nothing Then
-                                    ' The first six characters of the stored entry are dropped
-                                    ' before comparing with the key column.
-                                    Dim ARRAY_VALUE As String = Right(ARRAY_Value_ID(I), ARRAY_Value_ID(I).Length - 6)
+                                    ' The "DRANERO" prefix and the padded row of the stored entry
+                                    ' are dropped before comparing with the key column.
+                                    Dim ARRAY_VALUE As String = Right(ARRAY_Value_ID(I), ARRAY_Value_ID(I).Length - 7 - ARRAY_ID(I).Length)
                                     If Not DataGridView_Nomenclature(Str_Nom_colonne_unique, II).Value = Nothing Then
                                         If DataGridView_Nomenclature(Str_Nom_colonne_unique, II).Value.ToString = ARRAY_VALUE Then
                                             DataGridView_Nomenclature.Rows.RemoveAt(II)

@@ -79,10 +79,8 @@ Public Class Dialog_Insertion_Bloc
 
         RichTextBox_info_commande_2.AppendText(vbCrLf & Str_texte_a_ajouter)
         RichTextBox_info_commande_2.SelectionStart = starIndex
-        ' The +1 covers that break, which the RichTextBox stores as one character although vbCrLf
-        ' has two. Example: old text of 40 characters and message "OK" give a selection from 40 to
-        ' 42.
-        RichTextBox_info_commande_2.SelectionLength = Str_texte_a_ajouter.Length + 1
+        ' It runs to the end of the text, however many characters the box stores for that break.
+        RichTextBox_info_commande_2.SelectionLength = RichTextBox_info_commande_2.TextLength - starIndex
 
         If Type_Couleur = Type_Couleur_texte.Noir Then RichTextBox_info_commande_2.SelectionColor = System.Drawing.Color.Black
         If Type_Couleur = Type_Couleur_texte.Rouge Then RichTextBox_info_commande_2.SelectionColor = System.Drawing.Color.Red
@@ -167,10 +165,12 @@ Public Class Dialog_Insertion_Bloc
     End Sub
 
     Private Sub Button_ajouter_texte_Click(sender As Object, e As EventArgs) Handles Button_ajouter_texte.Click
+        Bool_en_cours_d_importation = True
         Dim Class_Attributs As Class_Attributs = New Class_Attributs
         Class_Attributs.Importer_Datagrdiview_TEXTE(DataGridView_BD1, Form_DRANERO_BrasaNix.DWG1, TextBox_texte_rchercher.Text, "", "DWG 1")
         Maj_texte_information_logiciel("Importations Textes : " + TextBox_texte_rchercher.Text, Type_Couleur_texte.Noir)
         DataGridView_BD1.AutoResizeColumns()
+        Bool_en_cours_d_importation = False
     End Sub
 
     Private Sub Dialog_Tableur_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
@@ -248,6 +248,7 @@ Public Class Dialog_Insertion_Bloc
             Using Class_DRANERO_Teigha_tempo As Class_DRANERO_Teigha = New Class_DRANERO_Teigha
                 ' The description column is added before the descriptions are listed and analysed.
                 Class_DRANERO_Teigha_tempo.Ajouter_colonne_datagridview(DataGridView_BD1, "Column_Nomenclature_Description", True, True)
+                Class_DRANERO_Teigha_tempo.Ajouter_colonne_datagridview(DataGridView_BD1, "Column_Nomenclature_Description_Visible", True, True)
             End Using
             Dim Class_DRANERO_Nomenclature As Class_DRANERO_Nomenclature = New Class_DRANERO_Nomenclature
 
@@ -705,12 +706,13 @@ Public Class Dialog_Insertion_Bloc
     Private Sub Supprimer_lignes_selectione(ByVal DataGridView_1 As DataGridView)
         Dim i As Integer
         Dim J As Integer
+        Dim Lignes_selectionnees = DataGridView_1.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.OwningRow).ToList
         For i = 0 To DataGridView_1.RowCount - 1
             If i >= 0 Then
                 If i <= DataGridView_1.RowCount - 1 Then
                     Dim Bool_test_trouve_cette_ligne_dans_les_selections As Boolean = False
-                    For J = 0 To DataGridView_1.SelectedCells.Count - 1
-                        If DataGridView_1.SelectedCells(J).RowIndex = i Then
+                    For J = 0 To Lignes_selectionnees.Count - 1
+                        If Lignes_selectionnees(J) Is DataGridView_1.Rows(i) Then
                             Bool_test_trouve_cette_ligne_dans_les_selections = True
                             Exit For
                         End If

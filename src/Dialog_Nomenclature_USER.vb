@@ -314,9 +314,9 @@ Public Class Dialog_Nomenclature_USER
                     Dim Str_nom_bloc As String
                     ' Each image is written as a jpg in a folder beside the drawing, named after
                     ' the hidden block-name column.
-                    Str_nom_bloc = Path.GetDirectoryName(Form_DRANERO_BrasaNix.DWG1.Filename) & "\_DRANERO_Images\" & DataGridView_Nomenclature.Item("Column_Nom_Bloc", i).Value & ".jpg"
+                    Str_nom_bloc = Path.Combine(Path.GetDirectoryName(Form_DRANERO_BrasaNix.DWG1.Filename), "_DRANERO_Images", DataGridView_Nomenclature.Item("Column_Nom_Bloc", i).Value & ".jpg")
                     Dim image_bloc As Bitmap
-                    image_bloc = DataGridView_Nomenclature.Item("Column_Image", i).Value
+                    image_bloc = DataGridView_Nomenclature.Item("Column_IMAGE", i).Value
                     ' Existing files are never overwritten. A failed save, such as a missing
                     ' folder or an empty image cell, is ignored so the other rows are still
                     ' written.

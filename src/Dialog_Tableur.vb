@@ -73,10 +73,9 @@ Public Class Dialog_Tableur
 
 
         Me.RichTextBox_Info_Commande_2.SelectionStart = Longueur
-        ' RichTextBox stores the appended CR LF as a single line break, so the new content is the
-        ' text length plus 1. For example, 40 existing characters plus "abc" selects characters 40
-        ' to 43.
-        Me.RichTextBox_Info_Commande_2.SelectionLength = Str_texte_a_ajouter.Length + 1
+        ' Everything appended (the line break and the text) is selected, however many characters
+        ' the box stores for the break.
+        Me.RichTextBox_Info_Commande_2.SelectionLength = Me.RichTextBox_Info_Commande_2.TextLength - Longueur
 
         If Type_Couleur = Type_Couleur_texte.Noir Then
             Me.RichTextBox_Info_Commande_2.SelectionColor = System.Drawing.Color.Black
