@@ -19,17 +19,7 @@ Public Class Dialog_Bounding_box
 
     Public Function Play() As Boolean
         Dim BD As DataGridView = BD_choisie(ComboBox_BD.Text)
-        Dim Str_erreur As String = ""
-        Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
-            If Not (My_Class_DRANERO_Teigha.Verification_presence_colonne(BD, "DRANERO-HANDLE") And My_Class_DRANERO_Teigha.Verification_presence_colonne(BD, "DRANERO-DWG")) Then
-                Str_erreur = "Aucun bloc présent dans " & ComboBox_BD.Text
-            Else
-                For Each Ligne As DataGridViewRow In BD.Rows
-                    If Ligne.Cells("DRANERO-DWG").Value = "DWG 1" And Form_DRANERO_BrasaNix.DWG1 Is Nothing Then Str_erreur = "Aucun fichier DWG 1 ouvert"
-                    If Ligne.Cells("DRANERO-DWG").Value = "DWG 2" And Form_DRANERO_BrasaNix.DWG2 Is Nothing Then Str_erreur = "Aucun fichier DWG 2 ouvert"
-                Next
-            End If
-        End Using
+        Dim Str_erreur As String = Str_erreur_lignes_DWG(BD, "DRANERO-HANDLE", "Aucun bloc présent dans " & ComboBox_BD.Text)
         If Str_erreur <> "" Then
             Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " - " & Str_erreur, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
             Return False

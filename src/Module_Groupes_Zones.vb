@@ -67,6 +67,20 @@ Module Module_Groupes_Zones
         Return False
     End Function
 
+    ''' <summary>
+    ''' "" when the grid has Str_colonne and DRANERO-DWG and every drawing its rows name is open; otherwise the error
+    ''' (Str_absente when a column is missing).
+    ''' </summary>
+    Function Str_erreur_lignes_DWG(ByVal BD As DataGridView, ByVal Str_colonne As String, ByVal Str_absente As String) As String
+        If Not (Bool_colonne(BD, Str_colonne) And Bool_colonne(BD, "DRANERO-DWG")) Then Return Str_absente
+        Dim Str_erreur As String = ""
+        For Each Ligne As DataGridViewRow In BD.Rows
+            If Ligne.Cells("DRANERO-DWG").Value = "DWG 1" And Form_DRANERO_BrasaNix.DWG1 Is Nothing Then Str_erreur = "Aucun fichier DWG 1 ouvert"
+            If Ligne.Cells("DRANERO-DWG").Value = "DWG 2" And Form_DRANERO_BrasaNix.DWG2 Is Nothing Then Str_erreur = "Aucun fichier DWG 2 ouvert"
+        Next
+        Return Str_erreur
+    End Function
+
     ''' <summary>Lists the blocks of the drawing in each ComboBox, keeping the text each one holds.</summary>
     Sub Lister_blocs(ByVal DWG As Database, ByVal ParamArray Les_ComboBox() As ComboBox)
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
