@@ -27,8 +27,6 @@ Partial Class Dialog_Importer_information_schema_elec
         Me.ComboBox_DWG = New System.Windows.Forms.ComboBox()
         Me.Label_BD = New System.Windows.Forms.Label()
         Me.ComboBox_BD = New System.Windows.Forms.ComboBox()
-        Me.Label_bloc_cartouche = New System.Windows.Forms.Label()
-        Me.TextBox_bloc_cartouche = New System.Windows.Forms.TextBox()
         Me.Label_attributs = New System.Windows.Forms.Label()
         Me.TextBox_attributs = New System.Windows.Forms.TextBox()
         Me.TableLayoutPanel1.SuspendLayout()
@@ -42,7 +40,7 @@ Partial Class Dialog_Importer_information_schema_elec
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 129)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(288, 102)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -102,33 +100,17 @@ Partial Class Dialog_Importer_information_schema_elec
         Me.ComboBox_BD.Items.AddRange(New Object() {"BD 1", "BD 2"})
         Me.ComboBox_BD.Text = "BD 1"
         '
-        'Label_bloc_cartouche
-        '
-        Me.Label_bloc_cartouche.AutoSize = True
-        Me.Label_bloc_cartouche.Location = New System.Drawing.Point(12, 69)
-        Me.Label_bloc_cartouche.Name = "Label_bloc_cartouche"
-        Me.Label_bloc_cartouche.TabIndex = 5
-        Me.Label_bloc_cartouche.Text = "Cartouche (nom contenant) :"
-        '
-        'TextBox_bloc_cartouche
-        '
-        Me.TextBox_bloc_cartouche.Location = New System.Drawing.Point(200, 66)
-        Me.TextBox_bloc_cartouche.Name = "TextBox_bloc_cartouche"
-        Me.TextBox_bloc_cartouche.Size = New System.Drawing.Size(230, 20)
-        Me.TextBox_bloc_cartouche.TabIndex = 6
-        Me.TextBox_bloc_cartouche.Text = "FDP_"
-        '
         'Label_attributs
         '
         Me.Label_attributs.AutoSize = True
-        Me.Label_attributs.Location = New System.Drawing.Point(12, 96)
+        Me.Label_attributs.Location = New System.Drawing.Point(12, 69)
         Me.Label_attributs.Name = "Label_attributs"
         Me.Label_attributs.TabIndex = 7
         Me.Label_attributs.Text = "Attributs (séparés par ;) :"
         '
         'TextBox_attributs
         '
-        Me.TextBox_attributs.Location = New System.Drawing.Point(200, 93)
+        Me.TextBox_attributs.Location = New System.Drawing.Point(200, 66)
         Me.TextBox_attributs.Name = "TextBox_attributs"
         Me.TextBox_attributs.Size = New System.Drawing.Size(230, 20)
         Me.TextBox_attributs.TabIndex = 8
@@ -140,13 +122,11 @@ Partial Class Dialog_Importer_information_schema_elec
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(446, 170)
+        Me.ClientSize = New System.Drawing.Size(446, 143)
         Me.Controls.Add(Me.Label_DWG)
         Me.Controls.Add(Me.ComboBox_DWG)
         Me.Controls.Add(Me.Label_BD)
         Me.Controls.Add(Me.ComboBox_BD)
-        Me.Controls.Add(Me.Label_bloc_cartouche)
-        Me.Controls.Add(Me.TextBox_bloc_cartouche)
         Me.Controls.Add(Me.Label_attributs)
         Me.Controls.Add(Me.TextBox_attributs)
         Me.Controls.Add(Me.TableLayoutPanel1)
@@ -169,8 +149,6 @@ Partial Class Dialog_Importer_information_schema_elec
     Friend WithEvents ComboBox_DWG As System.Windows.Forms.ComboBox
     Friend WithEvents Label_BD As System.Windows.Forms.Label
     Friend WithEvents ComboBox_BD As System.Windows.Forms.ComboBox
-    Friend WithEvents Label_bloc_cartouche As System.Windows.Forms.Label
-    Friend WithEvents TextBox_bloc_cartouche As System.Windows.Forms.TextBox
     Friend WithEvents Label_attributs As System.Windows.Forms.Label
     Friend WithEvents TextBox_attributs As System.Windows.Forms.TextBox
 End Class
