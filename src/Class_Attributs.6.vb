@@ -53,7 +53,7 @@ Partial Public Class Class_Attributs
     ''' Returns True only when a layer has exactly this name. The comparison is case-sensitive, and
     ''' the transaction is never committed.
     ''' </summary>
-    Private Function Bool_test_layer(db As Teigha.DatabaseServices.Database, Str_layer_a_tester As String) As Boolean
+    Public Function Bool_test_layer(db As Teigha.DatabaseServices.Database, Str_layer_a_tester As String) As Boolean
         Bool_test_layer = False
         Using tr As Teigha.DatabaseServices.Transaction = db.TransactionManager.StartTransaction()
             Using BlkTable As LayerTable = tr.GetObject(db.LayerTableId, OpenMode.ForWrite, False, True)

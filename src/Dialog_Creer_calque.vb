@@ -32,6 +32,12 @@ Public Class Dialog_Creer_calque
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
             My_Class_DRANERO_Teigha.Creer_layer(DWG, Str_nom_calque, CInt(NumericUpDown_couleur.Value))
         End Using
+        Using My_Class_Attributs As New Class_Attributs
+            If My_Class_Attributs.Bool_test_layer(DWG, Str_nom_calque) = False Then
+                Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " : calque " & Str_nom_calque & " absent de " & ComboBox_DWG.Text, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
+                Return False
+            End If
+        End Using
         Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Me.Text & " : calque " & Str_nom_calque & " présent dans " & ComboBox_DWG.Text, Form_DRANERO_BrasaNix.Type_Couleur_texte.Vert)
         Return True
     End Function

@@ -200,6 +200,8 @@ Public Class Importer_Info_DWG_Tests
         Dim f As New Dialog_Creer_calque
         f.Load_save(Save("DWG 1", " ", "5"))
         Verifier_erreur(f.Play(), "Nom du calque vide")
+        f.Load_save(Save("DWG 1", "A/B", "5"))
+        Verifier_erreur(f.Play(), "calque A/B absent de DWG 1")
         f.Load_save(Save("DWG 1", "NOUVEAU", "5"))
         Assert.True(f.Play())
         Dim Calques As New ListBox
