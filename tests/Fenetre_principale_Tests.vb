@@ -107,6 +107,7 @@ Public Class Fenetre_principale_Tests
         Return p
     End Function
 
+    Private Const Exemples As String = "Créer le calque DRANERO,Créer un QR code DWG,Dossier - Mise à jour" ' the model plugins, sorted
     Private Const Calque As String = "V0.1" & vbCrLf & "DWG 1" & vbCrLf & "#CALQUE#" & vbCrLf & "2"
     Private Const Enregistrer As String = "V0.1" & vbCrLf & "True" & vbCrLf & "False" & vbCrLf & "False" & vbCrLf & "False" & vbCrLf
     Private Const Colonne As String = "V0.1" & vbCrLf & "BD 1" & vbCrLf & "COL" & vbCrLf & "#CALQUE#" & vbCrLf & "False"
@@ -193,7 +194,7 @@ Public Class Fenetre_principale_Tests
         F.FolderBrowserDialog_mon_dossier.SelectedPath = Dossier : Rep(DR.OK) : Clic("Button_definir_path_Click")
         Assert.Equal(Dossier, Ini.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "MON_DOSSIER", Fichier))
         Assert.Contains("choisi", F.TreeView_Path.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
-        Assert.Equal("Créer le calque DRANERO", Noms())
+        Assert.Equal(Exemples, Noms())
         Clic("Button_actu_info_usb_Click")
         Assert.Equal("Date de fin : ", F.Label_date_fin.Text)
         Assert.Equal("Numéro du Dongle USB : ", F.Label_HID_DONGLE.Text)
@@ -292,11 +293,11 @@ Public Class Fenetre_principale_Tests
         Clic("ActualiserLesFonctionsToolStripMenuItem_Click")
         Assert.Equal(2, Plg.Rows.Count)
         Rep(DR.OK) : Clic("RestaurerLesFonctionsParDéfautEnConservantVosFonctionsToolStripMenuItem_Click")
-        Assert.Equal(3, Plg.Rows.Count)
+        Assert.Equal(5, Plg.Rows.Count)
         Rep(DR.Cancel) : Clic("RestaurerLesFonctionsParDéfautToolStripMenuItem_Click")
-        Assert.Equal(3, Plg.Rows.Count)
+        Assert.Equal(5, Plg.Rows.Count)
         Rep(DR.OK) : Clic("RestaurerLesFonctionsParDéfautToolStripMenuItem_Click")
-        Assert.Equal("Créer le calque DRANERO", Noms())
+        Assert.Equal(Exemples, Noms())
         Assert.False(File.Exists(Path.Combine(Dossier, "Mien.dranero")))
         Dim Zip = Path.Combine(Dossier, "..", Guid.NewGuid.ToString("N") & ".zip")
         F.SaveFileDialog_ZIP.FileName = Zip : Rep(DR.OK) : Clic("ExporterLesFonctionsToolStripMenuItem_Click")

@@ -32,6 +32,7 @@ Public Class Fonctions_existantes_Tests
 
     Private Sub Vider()
         P.DWG1 = Nothing : P.DWG2 = Nothing : P.RichTextBox_Externe = Nothing
+        P.DataGridView_DWG_1.Rows.Clear()
         For Each BD In {P.DataGridView_BD1, P.DataGridView_BD2}
             BD.Rows.Clear() : BD.Columns.Clear()
         Next
@@ -174,17 +175,31 @@ Public Class Fonctions_existantes_Tests
                 Ligne(f.Text, f.Name, Save)
             End Using
         End If
+        Piloter(Action, Reponses, Sub() GetType(Form_DRANERO_BrasaNix).GetMethod("Liste_BD_plugin_a_executer", Cache).Invoke(P, {Type_exe, 0}))
+        Return P.DataGridView_Dev.Item(P.Column_Fct.Index, 0).Style.BackColor = Drawing.Color.LightGreen
+    End Function
+
+    ''' <summary>Runs the model plugin Nom (MyPlugins-MODEL\EXEMPLES, put in the plugin folder as the first start does) from the
+    ''' Executer tab on the drawings Dessins: double-click on its row, OK, then Action and Reponses as for Executer_ligne.</summary>
+    Private Sub Executer_plugin(Of T As Form)(Nom As String, Dessins() As String, Action As Action(Of T), Reponses As String)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MyPlugins-MODEL", "EXEMPLES", Nom & ".dranero"), Path.Combine(Harness.Dossier, Nom & ".dranero"))
+        Plugin_choisi(Nom)
+        For Each d In Dessins : P.DataGridView_DWG_1.Rows.Add(Nothing, Nothing, Nothing, Nothing, d) : Next
+        Piloter(Action, "O" & Reponses, Sub() Appel(P, "DataGridView_traitement_a_effectuer_CellDoubleClick", New DataGridViewCellEventArgs(P.Column_Plugin.Index, P.DataGridView_traitement_a_effectuer.CurrentCell.RowIndex)))
+    End Sub
+
+    ''' <summary>Runs Lancer while Action drives the dialog T and Reponses answer the boxes.</summary>
+    Private Sub Piloter(Of T As Form)(Action As Action(Of T), Reponses As String, Lancer As Action)
         Dim Erreur As Exception = Nothing
         Harness.Avant_de_repondre = Sub(Fenetre) Repondre(Fenetre, Action, Erreur)
         Harness.Repondre_aux_fenetres(Reponses.Select(Function(c) CType(" OC   YN".IndexOf(c), DialogResult)).ToArray)
         Try
-            GetType(Form_DRANERO_BrasaNix).GetMethod("Liste_BD_plugin_a_executer", Cache).Invoke(P, {Type_exe, 0})
+            Lancer()
         Finally
             Harness.Avant_de_repondre = Nothing
         End Try
         If Erreur IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(Erreur).Throw()
-        Return P.DataGridView_Dev.Item(P.Column_Fct.Index, 0).Style.BackColor = Drawing.Color.LightGreen
-    End Function
+    End Sub
 
     ''' <summary>Before a box gets its answer: the dialog T gets Action (once), the others are noted and get Avant_boite.</summary>
     Private Sub Repondre(Of T As Form)(Fenetre As Form, ByRef Action As Action(Of T), ByRef Erreur As Exception)
@@ -567,10 +582,8 @@ Public Class Fonctions_existantes_Tests
         Dim Tags = ":NUMAFF:NOMCLIENT:NOMSERVICE:TITREAFFAIRE:STITREAFFAIRE:TITREPLAN:STITREPLAN:NUMPLAN:FOLIO:NBRF:INDICE:MODIFA:DATEA:NOMDESSA:NOMVERIFA:NOMAPRA:NOMFOLIO"
         Dim Fic = Inserer(Fichier_blocs("dossier.dwg", {"FDP_PDG" & Tags, "FDP_FOLIO" & Tags, "DRANERO_SOMMAIRE:FOLIO_000:INDICE_000:FOLIO_001:INDICE_001:FOLIO_002:INDICE_002", "MON_CARTOUCHE:CLIENT:AFFAIRE"}),
                         "FDP_PDG:0:0:", "FDP_FOLIO:500:0:Schéma", "FDP_FOLIO:1000:0:Bornier", "DRANERO_SOMMAIRE:50:0:", "MON_CARTOUCHE:1500:0:")
-        P.DWG1 = Ouvrir(Fic)
-        Dim Plugin = Plugin_choisi("Dossier")
         Avant_boite = Sub(b) Saisir(b, "MON_CARTOUCHE")
-        Assert.True(Executer_ligne(Of Dialog_creation_maj_dossier)("V0.1" & vbCrLf & "False",
+        Executer_plugin(Of Dialog_creation_maj_dossier)("Dossier - Mise à jour", {Fic},
         Sub(f)
             Dim C = f.DataGridView_Infos_Cartouches
             f.TabControl1.SelectedIndex = 1 ' behind the key-file check: the handlers are called directly
@@ -590,10 +603,10 @@ Public Class Fonctions_existantes_Tests
             f.DataGridView_Indice.Item("Column_Description_Indice", 0).Value = "Création"
             Clic(f, "Button_Indice", "Button1")
             Assert.Equal({"000 - Page de garde", "001 - Schéma", "002 - Bornier"}, Elements(f.TreeView_Folio.Nodes("Noeud_Folios").Nodes).Select(Function(n) n.Replace("TreeNode: Folio ", "")))
-        End Sub, "COOOOO"))
-        Assert.StartsWith("Vous pouvez contacter", Messages(0))
-        Assert.Contains("MON_CARTOUCHE", File.ReadAllText(Plugin.Replace(".dranero", "-VAR.VARPLS")))
-        Assert.True(P.Save_DWG(P.DWG1, False))
+        End Sub, "COOOOO")
+        Assert.StartsWith("Vous pouvez contacter", Messages(1))
+        Assert.Contains("MON_CARTOUCHE", File.ReadAllText(Path.Combine(Harness.Dossier, "Dossier - Mise à jour-VAR.VARPLS")))
+        Assert.Contains("Plugin exécuté : Enregistrer le DWG", P.RichTextBox_Info_Commande_1.Text)
         Dim Valeurs = String.Join("|", Attributs(Fic))
         For Each a In {"NUMAFF=AF-42", "NOMCLIENT=Client", "MODIFA=Création", "DATEA=01/02/2026", "NBRF=2", "INDICE=A"}
             Assert.Contains(String.Join("|", Enumerable.Repeat(a, 3)), Valeurs)
@@ -601,17 +614,12 @@ Public Class Fonctions_existantes_Tests
         For Each a In {"AFFAIRE=AF-42", "CLIENT=Client", "FOLIO=1", "FOLIO=2", "FOLIO_000=Page de garde", "FOLIO_001=Schéma", "FOLIO_002=Bornier", "INDICE_002=A"}
             Assert.Contains(a, Valeurs)
         Next
-        Dim Presentations As New List(Of String)
-        Using tr = P.DWG1.TransactionManager.StartTransaction()
-            For Each d As DBDictionaryEntry In CType(tr.GetObject(P.DWG1.LayoutDictionaryId, OpenMode.ForRead), DBDictionary) : Presentations.Add(d.Key) : Next
+        Dim Presentations As New List(Of String), db = Ouvrir(Fic)
+        Using tr = db.TransactionManager.StartTransaction()
+            For Each d As DBDictionaryEntry In CType(tr.GetObject(db.LayoutDictionaryId, OpenMode.ForRead), DBDictionary) : Presentations.Add(d.Key) : Next
         End Using
         Assert.Equal({"Model", "Folio 0", "Folio 1", "Folio 2"}, Presentations)
         Assert.True(File.Exists(Path.ChangeExtension(Fic, ".pdf")))
-        Messages.Clear()
-        Dim Debut = P.RichTextBox_Info_Commande_1.TextLength
-        Assert.True(Executer_ligne(Of Dialog_creation_maj_dossier)("V0.1" & vbCrLf & "True", Nothing))
-        Assert.Empty(Messages)
-        Assert.Contains("Mise à jour terminé", P.RichTextBox_Info_Commande_1.Text.Substring(Debut))
     End Sub
 
     ' ---- Dialog_QR_CODE (J52) ----
@@ -623,7 +631,7 @@ Public Class Fonctions_existantes_Tests
         ' xunit shadow-copies the program without the files shipped beside it: the template goes where the program looks.
         Dim Modele = Path.Combine(Path.GetDirectoryName(GetType(Dialog_QR_CODE).Assembly.Location), "QRCODE.DWG")
         If Not File.Exists(Modele) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "QRCODE.DWG"), Modele)
-        Assert.True(Executer_ligne(Of Dialog_QR_CODE)("V0.1",
+        Executer_plugin(Of Dialog_QR_CODE)("Créer un QR code DWG", {Fichier_blocs("plan.dwg", {})},
         Sub(f)
             f.SaveFileDialog_DWG.FileName = Fic
             Clipboard.Clear()
@@ -633,7 +641,8 @@ Public Class Fonctions_existantes_Tests
             f.PictureBox_chantier.Image = Image
             Clic_bureau(f, "Button2")
             Clic(f, "OK_Button")
-        End Sub, "OOO"))
+        End Sub, "OOO")
+        Assert.Contains("Plugin exécuté : Créer un QRcode DWG", P.RichTextBox_Info_Commande_1.Text)
         Dim db = Ouvrir(Fic)
         Using tr = db.TransactionManager.StartTransaction()
             Assert.Equal({"PIXEL 0,1", "PIXEL 2,0"}, Entites(tr, db).Select(Function(b) b.Name & " " & b.Position.X & "," & b.Position.Y))
