@@ -68,7 +68,7 @@ Partial Public Class Class_Attributs
                 Using btr As BlockTableRecord = Tr_03.GetObject(BlocTable1(BlockTableRecord.ModelSpace), OpenMode.ForRead)
                     For Each objid As ObjectId In btr
                         Try
-                            Using obj As DBObject = Tr_03.GetObject(objid, OpenMode.ForRead, False, True)
+                            Using obj As DBObject = Tr_03.GetObject(objid, OpenMode.ForWrite, False, True)
                                 Dim str_nom_bloc As String = ""
                                 Try
                                     str_nom_bloc = obj.GetType().Name
@@ -268,10 +268,9 @@ Partial Public Class Class_Attributs
                                                 ' References whose resolved name contains "DRANERO"
                                                 ' are neither read nor added to the list of handles.
                                                 If Not Str_name_Bloc.Contains("DRANERO") Then
-                                                    ' Only block references whose resolved name lacks
+                                                    ' Block references whose resolved name lacks
                                                     ' "DRANERO" are recorded as already read. Texts are
-                                                    ' never recorded, so a text that shares two groups
-                                                    ' with the pointed block is appended once per group.
+                                                    ' recorded in their own branches below.
                                                     Liste_handle_save.Items.Add(Bk_update.Handle.ToString)
                                                     For Compteur_attrebutcollect = 0 To Bk_update.AttributeCollection.Count - 1
                                                         Using AttributeReference1 As AttributeReference = Bk_update.AttributeCollection(Compteur_attrebutcollect).GetObject(OpenMode.ForRead, False, True)
@@ -342,6 +341,7 @@ Partial Public Class Class_Attributs
                                                 DataGridView_Blocs.Columns(int_numero_colonne).ReadOnly = True
                                             End If
                                             Using MText1 As MText = obj
+                                                Liste_handle_save.Items.Add(MText1.Handle.ToString)
                                                 If DataGridView_Blocs.Item("GROUPE-TEXTE", Int_row).Value = "" Then
                                                     ' Contents is the raw MText string, so any
                                                     ' formatting codes are copied along with the words.
@@ -373,6 +373,7 @@ Partial Public Class Class_Attributs
                                                 DataGridView_Blocs.Columns(int_numero_colonne).ReadOnly = True
                                             End If
                                             Using MText1 As DBText = obj
+                                                Liste_handle_save.Items.Add(MText1.Handle.ToString)
                                                 If DataGridView_Blocs.Item("GROUPE-TEXTE", Int_row).Value = "" Then
                                                     DataGridView_Blocs.Item("GROUPE-TEXTE", Int_row).Value = MText1.TextString
                                                 Else
