@@ -343,6 +343,8 @@ Partial Public Class Class_Attributs
                                                     Dim attIds As New ObjectIdCollection()
 
                                                     objBlockReference.ExplodeGeometryToBlock(BlockTableRecord, attIds)
+                                                    objBlockReference.UpgradeOpen()
+                                                    objBlockReference.Erase()
 
                                                     Exit For
                                                 End If
@@ -453,13 +455,13 @@ Partial Public Class Class_Attributs
                                             ' do not.
                                             For i As Integer = 0 To DataGridView_Blocs.Rows.Count - 1
 
-                                                ' The cell value is turned into text, every "."
-                                                ' becomes "," and CType parses the result with the
-                                                ' current culture. This assumes a culture whose
-                                                ' decimal separator is a comma. An empty POSITION_X
+                                                ' The cell value is turned into text, every ","
+                                                ' becomes "." and the result is parsed with the
+                                                ' invariant culture, so "2,5" and "2.5" both read as
+                                                ' 2.5 whatever the current culture. An empty POSITION_X
                                                 ' cell throws here, and the outer Catch then drops
                                                 ' this block.
-                                                Dim Double_position_X_DTG As Double = CType(DataGridView_Blocs.Item("DRANERO-POSITION_X", i).Value.ToString.Replace(".", ","), Double)
+                                                Dim Double_position_X_DTG As Double = Double.Parse(DataGridView_Blocs.Item("DRANERO-POSITION_X", i).Value.ToString.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
                                                 Dim Double_position_X_DTG_Distance As Double = Double_position_X_DTG + Double_distance
 
                                                 If Double_position_X_DTG < objBlockReference.Position.Coordinate(0) Then

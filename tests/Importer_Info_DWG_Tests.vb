@@ -158,6 +158,8 @@ Public Class Importer_Info_DWG_Tests
         f.Load_save(Save("DWG 1", "BD 1", "10", "ETIQ"))
         Verifier_erreur(f.Play(), "Aucun bloc importé dans BD 1")
         Importer_portes()
+        ' A decimal point in the position is read as such whatever the culture.
+        P.DataGridView_BD1("DRANERO-POSITION_X", 0).Value = "0.5"
         Assert.True(f.Play())
         Assert.Equal({"ETIQ", Nothing}, Colonne(P.DataGridView_BD1, "DRANERO-COMPLEMENT-ATT"))
         Assert.Equal({"E1", Nothing}, Colonne(P.DataGridView_BD1, "INFO"))

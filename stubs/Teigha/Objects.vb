@@ -55,6 +55,9 @@ Namespace Teigha.DatabaseServices
             Touch()
             Erased = True
         End Sub
+        ''' Open modes are not tracked, so an object is always writable.
+        Public Sub UpgradeOpen()
+        End Sub
         Friend Sub Touch()
             If Db IsNot Nothing Then Db.Touch(Me)
         End Sub
