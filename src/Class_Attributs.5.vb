@@ -53,6 +53,9 @@ Partial Public Class Class_Attributs
                 Catch ex As Teigha.Runtime.Exception
                     MsgBox("Erreur lors de la création du fichier " & vbCrLf & ex.Message, vbInformation, "DRANERO-BrasaNix")
                     Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Erreur lors de la création du fichier " & vbCrLf & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
+                Catch ex As System.IO.IOException
+                    MsgBox("Erreur lors de la création du fichier " & vbCrLf & ex.Message, vbInformation, "DRANERO-BrasaNix")
+                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Erreur lors de la création du fichier " & vbCrLf & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
                 End Try
             Else
                 MsgBox("Fichier en cours d'utilisation", vbInformation, "DRANERO-BrasaNix")
