@@ -556,7 +556,7 @@ Partial Public Class Class_Attributs
             ' count times the size of the definition.
             Using acBlkDef As BlockTableRecord = tm.GetObject(bRef.BlockTableRecord, OpenMode.ForWrite)
                 For Each acAttId As ObjectId In acAttCol
-                    Using acAttRef As AttributeReference = tm.GetObject(acAttId, OpenMode.ForWrite)
+                    Using acAttRef As AttributeReference = tm.GetObject(acAttId, OpenMode.ForWrite, False, True)
                         For Each acDefObjId As ObjectId In acBlkDef
                             Using acObj As DBObject = tm.GetObject(acDefObjId, OpenMode.ForRead)
                                 If TypeOf acObj Is AttributeDefinition Then
