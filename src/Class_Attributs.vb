@@ -96,6 +96,7 @@ Partial Public Class Class_Attributs
             Next
 
         End If
+        My_form_Calque.Dispose()
     End Sub
 
     ''' <summary>
@@ -260,7 +261,7 @@ Partial Public Class Class_Attributs
                             ' Mapping rows with either side empty are skipped, so unused combos in
                             ' the ten-row mapping are harmless.
                             If Attribut_DWG1 <> "" Then
-                                If Attribut_DWG2 <> "" Then
+                                If Attribut_DWG2 <> "" AndAlso Mydatagridview_DWG1.Columns.Contains(Attribut_DWG1) AndAlso Mydatagridview_DWG2.Columns.Contains(Attribut_DWG2) Then
 
                                     Dim Str_valeur_att_DWG1 As String = Mydatagridview_DWG1.Item(Attribut_DWG1, i).Value
                                     Dim Str_valeur_att_DWG2 As String = Mydatagridview_DWG2.Item(Attribut_DWG2, ii).Value
