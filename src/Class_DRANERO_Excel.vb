@@ -40,22 +40,26 @@ Public Class Class_DRANERO_Excel
         If disposing Then
             handle.Dispose()
         End If
-        ' COM objects are released only when a sheet was ever assigned. oWB and oXL are released
-        ' in that same branch.
+        ' The sheet is released only when one was ever assigned. oWB and oXL are released in
+        ' every case, and Excel is quit before oXL is released.
         If Not oSheet Is Nothing Then
             Try
                 Runtime.InteropServices.Marshal.ReleaseComObject(oSheet)
             Catch
             End Try
-            Try
-                Runtime.InteropServices.Marshal.ReleaseComObject(oWB)
-            Catch
-            End Try
-            Try
-                Runtime.InteropServices.Marshal.ReleaseComObject(oXL)
-            Catch
-            End Try
         End If
+        Try
+            Runtime.InteropServices.Marshal.ReleaseComObject(oWB)
+        Catch
+        End Try
+        Try
+            oXL.Quit()
+        Catch
+        End Try
+        Try
+            Runtime.InteropServices.Marshal.ReleaseComObject(oXL)
+        Catch
+        End Try
         ' Collect followed by WaitForPendingFinalizers lets the runtime wrappers finalize, so
         ' Excel's reference counts drop and its process can exit.
         Try
@@ -70,8 +74,8 @@ Public Class Class_DRANERO_Excel
 
 #Region "Export_Nomenclature"
     Sub Nomenclature_dans_excel_AVEC_IMAGE(ByRef DataGridView_Nomenclature As DataGridView, ByRef Str_OpenFileDialog_DWG As String, ByRef SaveFileDialog_Excel As SaveFileDialog, ByVal adresse_save As String)
-        ' From here each failing statement is skipped, so one bad row or image does not stop the
-        ' export.
+        ' From here each failing statement is skipped, except opening and saving the template, so
+        ' one bad row or image does not stop the export.
         On Error Resume Next
         'TITRE QUI VA DANS EXCEL
         Dim titre_excel As String
@@ -87,7 +91,9 @@ Public Class Class_DRANERO_Excel
 
         'SI ON VA PLUS LOIN ENVISAGEABLE PASSE FICHIER finstance FIELD
         'PAR DEFAUT ON AJOUTE EN 11 
+        On Error GoTo 0
         oWB = CType(oXL, Excel._Application).Workbooks.Open(adresse_save) 'Ouvre & assigne
+        On Error Resume Next
 
         oXL.Visible = False
         oXL.UserControl = False
@@ -150,6 +156,7 @@ Public Class Class_DRANERO_Excel
 
         ' Saves the active workbook, which is the one opened above as long as nothing else was
         ' activated on oXL.
+        On Error GoTo 0
         CType(oXL, Excel._Application).ActiveWorkbook.Save()
         CType(oXL, Excel._Application).ActiveWorkbook.Close()
 
@@ -166,7 +173,9 @@ Public Class Class_DRANERO_Excel
 
         'SI ON VA PLUS LOIN ENVISAGEABLE PASSE FICHIER finstance FIELD
         'PAR DEFAUT ON AJOUTE EN 11 
+        On Error GoTo 0
         oWB = CType(oXL, Excel._Application).Workbooks.Open(adresse_save) 'Ouvre & assigne
+        On Error Resume Next
 
         oXL.Visible = False
         oXL.UserControl = False
@@ -194,6 +203,7 @@ Public Class Class_DRANERO_Excel
 
         Next
 
+        On Error GoTo 0
         CType(oXL, Excel._Application).ActiveWorkbook.Save()
         CType(oXL, Excel._Application).ActiveWorkbook.Close()
 
@@ -221,6 +231,7 @@ Public Class Class_DRANERO_Excel
         Form_DRANERO_BrasaNix.Bool_en_cours_d_importation = False
 
         'ON OUVRE SEULEMENT LE FICHIER CELA SUFFFIT
+        oWB = Nothing
         oWB = CType(oXL, Excel._Application).Workbooks.Open(adresse_open_excel) 'Ouvre & assigne
 
         ' Returns when the workbook could not be opened, because Open errors are skipped above.
@@ -254,7 +265,7 @@ Public Class Class_DRANERO_Excel
             ' Count_Lines = 5. If no blank is found within 10001 rows, Count_Lines stays 0 and the
             ' import stops at the check below.
             For j As Integer = 0 To 10000
-                If oSheet.Cells(j + 1, 1).Value = "" Then
+                If Convert.ToString(oSheet.Cells(j + 1, 1).Value) = "" Then
                     Count_Lines = j
                     Exit For
                 End If
@@ -364,7 +375,7 @@ Public Class Class_DRANERO_Excel
                     'ON REMONTE TOUT CELLULES DE COLONNE JUSQU'à TROUVER IDENTIFIANT CORRESPONDANT
                     For K = 0 To MyDatagridview.RowCount - 1
                         'SI IDENTIFIANT CORRESPONDANT
-                        If MyDatagridview(column_begin, K).Value.ToString = IDENTIFIANT_Excel Then
+                        If Convert.ToString(MyDatagridview(column_begin, K).Value) = IDENTIFIANT_Excel Then
                             'ON REMONTE TOUS 
                             'ON REMONTE TOUT LES COLONNES POUR REMPLIR LES LIGNE
                             For i = 0 To MyDatagridview.ColumnCount - 1
@@ -511,8 +522,12 @@ Public Class Class_DRANERO_Excel
         End If
 
         'ON SAUVELA FEUILLE
+        Err.Clear()
         xlBook.SaveAs(Filename:=adresse_save_excel,
         AccessMode:=Excel.XlSaveAsAccessMode.xlNoChange)
+        If Err.Number <> 0 Then
+            MsgBox("EXPORTATION ANNULEE - ENREGISTREMENT IMPOSSIBLE : " & adresse_save_excel, vbExclamation, "DRANERO-BrasaNix")
+        End If
         xlBook.Close(False, misValue, misValue)
         ' Quit, dropping the references and the forced collection together let the separate Excel
         ' process end.
@@ -649,11 +664,15 @@ Public Class Class_DRANERO_Excel
         Dim xlSheet As Excel._Worksheet = xlSheets.Item("BD1")
         Dim xlSheet_2 As Excel._Worksheet = xlSheets.Item("BD2")
 
-        'ON RENOMME FOLIOS
-        Renommer_folios(xlSheet, xlSheet_2)
+        If (xlSheet Is Nothing AndAlso Not MyDatagridview_1 Is Nothing) OrElse (xlSheet_2 Is Nothing AndAlso Not MyDatagridview_2 Is Nothing) Then
+            MsgBox("Votre fichier doit comporter les feuilles BD1 et BD2", MsgBoxStyle.Information, "DRANERO-BrasaNix")
+        Else
+            'ON RENOMME FOLIOS
+            Renommer_folios(xlSheet, xlSheet_2)
 
-        If Not MyDatagridview_1 Is Nothing Then Completer_Excel(MyDatagridview_1, xlSheet)
-        If Not MyDatagridview_2 Is Nothing Then Completer_Excel(MyDatagridview_2, xlSheet_2)
+            If Not MyDatagridview_1 Is Nothing Then Completer_Excel(MyDatagridview_1, xlSheet)
+            If Not MyDatagridview_2 Is Nothing Then Completer_Excel(MyDatagridview_2, xlSheet_2)
+        End If
 
         'ON POUVAIT AUSSI INTEGRER LES MACROS LORS DE L'ENREGISTREMENT DU FICHIER OU VIA LES DEV
         'INTEGRER LE FICHIER BAS A EXCEL
@@ -741,10 +760,13 @@ Public Class Class_DRANERO_Excel
         End Try
 
         'ON SAUVELA FEUILLE
-        xlBook.SaveAs(Filename:=adresse_save_excel,
-        AccessMode:=Excel.XlSaveAsAccessMode.xlNoChange)
-        xlBook.Close(False, misValue, misValue)
-        xlApp.Quit()
+        Try
+            xlBook.SaveAs(Filename:=adresse_save_excel,
+            AccessMode:=Excel.XlSaveAsAccessMode.xlNoChange)
+        Finally
+            xlBook.Close(False, misValue, misValue)
+            xlApp.Quit()
+        End Try
 
         xlApp = Nothing
         xlBooks = Nothing
@@ -1142,7 +1164,7 @@ Public Class Class_DRANERO_Excel
                 For K = 0 To MyDatagridview.RowCount - 1
 
                     'SI HANDLE CORRESPONDANT
-                    If MyDatagridview("DRANERO-HANDLE", K).Value.ToString = IDENTIFIANT_Excel Then
+                    If Convert.ToString(MyDatagridview("DRANERO-HANDLE", K).Value) = IDENTIFIANT_Excel Then
                         'ON REMONTE TOUS 
                         'ON REMONTE TOUT LES COLONNES POUR REMPLIR LES LIGNE
                         For i = 0 To MyDatagridview.ColumnCount - 1
@@ -1195,7 +1217,7 @@ Public Class Class_DRANERO_Excel
         'ON CREER UN TABLEAU AVEC LA DIMENSION DE CE QU'ON VA ENREGISTRER
         Dim Table(2 + MyDatagridview.RowCount - 1, MyDatagridview.ColumnCount - 1 + 1) As String
 
-        'ON AJOUTE DONC AVEC DONC UN DECALLLAGE DE 2
+        'ON AJOUTE DONC AVEC DONC UN DECALLLAGE DE 1 DANS EXCEL
         For j = 0 To MyDatagridview.RowCount - 1
             Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Exportation Excel - Ligne " & j, Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
 
@@ -1211,29 +1233,31 @@ Public Class Class_DRANERO_Excel
                     New_value = "'" & MyDatagridview(i, j).Value
 
                     'ON CHANGE LA DIMENSION POUR QUE CELA SOIT LE MEME NOMBRE DE BOUCLE du DATAGRIDVIEW
-                    Table(2 + j, i + 1) = New_value
+                    Table(j, i) = New_value
                 Else
-                    Table(2 + j, i + 1) = MyDatagridview(i, j).Value
+                    Table(j, i) = MyDatagridview(i, j).Value
                 End If
             Next
 
             '########################################
 
-            'ON RECUPERE FEUILLE OU ON VA TRAVAILLER
-            Dim xlRng1 As Microsoft.Office.Interop.Excel.Range = oSheet.Range(2 + (MyDatagridview.RowCount - 1), MyDatagridview.ColumnCount - 1 + 1)
-            xlRng1.Value = Table
-            'On doit définir les address
-            Dim Ligne_debut As Integer = j + 1
-            'POINT DEPART 1ere colonne 1ere ligne
-            Dim xlRange As Excel.Range = CType(oSheet.Cells(Ligne_debut, 1), Excel.Range)
+            If j = MyDatagridview.RowCount - 1 Then
+                'ON RECUPERE FEUILLE OU ON VA TRAVAILLER
+                Dim xlRng1 As Microsoft.Office.Interop.Excel.Range = oSheet.Range(2 + (MyDatagridview.RowCount - 1), MyDatagridview.ColumnCount - 1 + 1)
+                xlRng1.Value = Table
+                'On doit définir les address
+                Dim Ligne_debut As Integer = 2
+                'POINT DEPART 1ere colonne 1ere ligne
+                Dim xlRange As Excel.Range = CType(oSheet.Cells(Ligne_debut, 1), Excel.Range)
 
-            'POINT FIN DERNIERE LIGNE ET 
-            Dim number_of_line As Integer = Table.GetLength(0)
-            Dim xlRangeTwo As Excel.Range = CType(oSheet.Cells(Ligne_debut + number_of_line - 1, 9), Excel.Range)
+                'POINT FIN DERNIERE LIGNE ET 
+                Dim number_of_line As Integer = MyDatagridview.RowCount
+                Dim xlRangeTwo As Excel.Range = CType(oSheet.Cells(Ligne_debut + number_of_line - 1, MyDatagridview.ColumnCount), Excel.Range)
 
-            'ON AJOUTE LA VALEUR DE TABLE SUR SA RANGE
-            Dim xlRng As Microsoft.Office.Interop.Excel.Range = oSheet.get_Range(xlRange, xlRangeTwo)
-            xlRng.Value = Table
+                'ON AJOUTE LA VALEUR DE TABLE SUR SA RANGE
+                Dim xlRng As Microsoft.Office.Interop.Excel.Range = oSheet.get_Range(xlRange, xlRangeTwo)
+                xlRng.Value = Table
+            End If
         Next
 
         '#############################################
