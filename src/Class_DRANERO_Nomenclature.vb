@@ -41,15 +41,17 @@ Public Class Class_DRANERO_Nomenclature
         Dim int_resultat_nomenclature = DialogResult.OK
 
         Using My_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
+            Dim MyDB As Database = Nothing
+            Dim LayoutHlpDevice As LayoutHelperDevice = Nothing
+            Dim m_panel As Panel = Nothing
             Try
                 '-------------CREATION DU FICHIER DWG PRINCIPAL------------
                 File.Copy(Form_DRANERO_BrasaNix.DWG1.Filename, Str_SaveFileDialog_DWG, True)
-                Dim MyDB As Database = New Database
-                Dim LayoutHlpDevice As LayoutHelperDevice = Nothing
+                MyDB = New Database
                 'Ouverture du fichier DWG
                 My_Class_DRANERO_Teigha.Open_DWG(MyDB, Str_SaveFileDialog_DWG, Nothing, False)
                 '-------------INITIALISATION DWG PRINCIPAL------------
-                Dim m_panel As Panel = New Panel()
+                m_panel = New Panel()
                 ' The panel is never shown; initializeGraphics reads its Handle, which creates the
                 ' window. The LayoutHlpDevice it yields is used afterwards by
                 ' Modification_View_Extents_et_save_localisation_view.
@@ -96,6 +98,10 @@ Public Class Class_DRANERO_Nomenclature
                 Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture du fichier  DWG" & Str_SaveFileDialog_DWG, Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
             Catch ex As Teigha.Runtime.Exception
                 MsgBox("Erreur lors de la création du fichier DWG " & vbNewLine & ex.Message, vbInformation, "DRANERO-BrasaNix")
+            Finally
+                If LayoutHlpDevice IsNot Nothing Then LayoutHlpDevice.Dispose()
+                If MyDB IsNot Nothing Then MyDB.Dispose()
+                If m_panel IsNot Nothing Then m_panel.Dispose()
             End Try
         End Using
     End Sub
@@ -686,16 +692,15 @@ Public Class Class_DRANERO_Nomenclature
                 ' An empty cell in the column being summed leaves the row counted as one
                 ' occurrence.
                 If Not Datagridview_BD(Str_nom_colonne_additionner, int_Ligne).Value = Nothing Then
-                    ' The point is turned into a comma before the implicit conversion, which
-                    ' parses with the current culture. "2.5" becomes "2,5", which reads as 2.5
-                    ' under a comma-decimal culture.
-                    dbl_additionner_quantite = Datagridview_BD(Str_nom_colonne_additionner, int_Ligne).Value.ToString.Replace(".", ",")
+                    ' The comma is turned into a point and the text is parsed with the invariant
+                    ' culture, so "2.5" and "2,5" both read as 2.5 whatever the current culture.
+                    dbl_additionner_quantite = Double.Parse(Datagridview_BD(Str_nom_colonne_additionner, int_Ligne).Value.ToString.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
                     bool_additionner_quantite = True
                 End If
             End If
             Dim Str_Attributs_differencier As String = ""
             If Str_nom_colonne_differencier <> "" Then
-                Str_Attributs_differencier = Datagridview_BD(Str_nom_colonne_differencier, int_Ligne).Value
+                Str_Attributs_differencier = Convert.ToString(Datagridview_BD(Str_nom_colonne_differencier, int_Ligne).Value)
                 ' Upper-casing makes differentiating values that differ only in case fall into the
                 ' same row.
                 Str_Attributs_differencier = UCase(Str_Attributs_differencier)
@@ -1964,7 +1969,7 @@ Public Class Class_DRANERO_Nomenclature
     End Sub
     ''' <summary>
     ''' Copies each block record's Comments into Column_Nomenclature_Description for every row whose
-    ''' Str_colonne value is contained in the record's resolved name. Line breaks become spaces.
+    ''' Str_colonne value equals the record's resolved name. Line breaks become spaces.
     ''' </summary>
     Public Sub Liste_Description_bloc_dans_Datagridview_nomenclature(ByRef DataGridView_Nomenclature As DataGridView, db As Database, Str_colonne As String)
 
@@ -2001,10 +2006,10 @@ Public Class Class_DRANERO_Nomenclature
                         For int_row_datagridview As Integer = 0 To DataGridView_Nomenclature.Rows.Count - 1
                             If str_bloc_nom <> "" Then
                                 If Not DataGridView_Nomenclature(Str_colonne, int_row_datagridview).Value = "" Then
-                                    ' This is a substring test, so "VALVE" also matches "VALVE_2".
+                                    ' This is an exact test, so "VALVE" does not match "VALVE_2".
                                     ' When several records match, the last one in block-table
                                     ' order wins.
-                                    If str_bloc_nom.Contains(DataGridView_Nomenclature(Str_colonne, int_row_datagridview).Value) Then
+                                    If str_bloc_nom = Convert.ToString(DataGridView_Nomenclature(Str_colonne, int_row_datagridview).Value) Then
                                         ' Line breaks are replaced because the grid shows the
                                         ' description on a single line.
                                         DataGridView_Nomenclature("Column_Nomenclature_Description", int_row_datagridview).Value = Replace(btr.Comments, vbNewLine, " ")

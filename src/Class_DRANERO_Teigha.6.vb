@@ -65,11 +65,12 @@ Partial Public Class Class_DRANERO_Teigha
                                                                     Str_valeur_GROUPE = Str_valeur_GROUPE.Substring(0, Str_valeur_GROUPE.Length - 1)
                                                                 End If
                                                                 If IsNumeric(Str_valeur_GROUPE) Then
-                                                                    ' Assigning the string to an Integer rounds to the
-                                                                    ' nearest whole number, with halves going to the
-                                                                    ' even number. So "2,5" adds 2, "3,5" adds 4, and
+                                                                    ' The text is read with the invariant culture, and
+                                                                    ' assigning it to an Integer rounds to the nearest
+                                                                    ' whole number, with halves going to the even
+                                                                    ' number. So "2,5" adds 2, "3,5" adds 4, and
                                                                     ' fractions are never summed.
-                                                                    Dim Val_additionner As Integer = Str_valeur_GROUPE
+                                                                    Dim Val_additionner As Integer = Double.Parse(Str_valeur_GROUPE.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
                                                                     Str_total_ADDITIONNER = Str_total_ADDITIONNER + Val_additionner
                                                                     MyDATAGRIDVIEW.Item(Str_Colonne_a_additionner, kk).Style.BackColor = Color.LightGreen
                                                                 Else

@@ -201,6 +201,8 @@ Public Class Groupes_Zones_Tests
 
         Dim a As New Dialog_Aditionner_Repere
         a.Load_save(Save("DWG 1", "BD 1", "PUISSANCE", "ETIQ", "TOTAL", "0", "True", " W"))
+        ' A decimal point is read as such whatever the culture: 60.4 adds 60.
+        P.DataGridView_BD1("PUISSANCE", 3).Value = "60.4W"
         Assert.True(a.Play())
         Assert.Equal({"100 W", "5 W"}, Colonne("TOTAL").Take(2))
         Assert.Equal({"100 W", "5 W"}, Attributs_DWG("ETIQ", "TOTAL"))

@@ -135,11 +135,11 @@ Public Class Outils_1_Tests
     Public Sub Nomenclature_regroupe_BD1_dans_BD2_ou_dans_la_fenetre()
         P.DWG1 = Dessin("nomenclature.dwg", "POMPE", Trait())
         Remplir_BD1({"DRANERO-HANDLE", "DRANERO-LAYER", "DRANERO-NOM_BLOC", "TYPE", "QTE"},
-                    {"1A", "0", "POMPE", "A", "2"}, {"1B", "0", "POMPE", "A", "3"}, {"1C", "0", "POMPE", "B", Nothing}, {"1D", "0", "VANNE", "A", "1"})
+                    {"1A", "0", "POMPE", "A", "2"}, {"1B", "0", "POMPE", "A", "3"}, {"1C", "0", "POMPE", "B", Nothing}, {"1D", "0", "VANNE", "A", "1"}, {"1E", "0", "VANNE", "A", "0.5"})
         Dim Parametres = {"BD 1", "DWG 1", "DRANERO-NOM_BLOC", "TYPE", "QTE", "False"}
         Assert.True(Executer_ligne(New Dialog_Nomenclature, Save(Parametres.Concat({"True", "", ""}).ToArray)))
         Assert.Equal({"POMPE# A #", "POMPE# B #", "VANNE# A #"}, Colonne(P.DataGridView_BD2, "Column_Nom_Bloc_Visible"))
-        Assert.Equal({"5", "1", "1"}, Colonne(P.DataGridView_BD2, "Column_QUANTITE"))
+        Assert.Equal({"5", "1", "1.5"}, Colonne(P.DataGridView_BD2, "Column_QUANTITE"))
         ' Shown in the viewer, closed without saving the drawing.
         Harness.Repondre_aux_fenetres(DialogResult.OK, DialogResult.No)
         Assert.True(Executer_ligne(New Dialog_Nomenclature, Save(Parametres.Concat({"False", "", ""}).ToArray)))
