@@ -15,9 +15,9 @@ Partial Public Class Class_DRANERO_Teigha
                 tr.GetObject(db.BlockTableId,
                                           Teigha.DatabaseServices.OpenMode.ForWrite)
 
-                ' Every record in the block table is visited, model and paper space included. So a
-                ' layout holding more than 100 Polyline2d or more than 100 Spline entities is
-                ' cleaned the same way as a block definition.
+                ' Every record in the block table is visited, but model and paper space records are
+                ' skipped below, so only block definitions holding more than 100 Polyline2d or
+                ' more than 100 Spline entities are cleaned.
                 For Each BTrId As Teigha.DatabaseServices.ObjectId In acBlkTbl
                     Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Vérification si hachure explosée : " & BTrId.Handle.ToString, Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
 
@@ -30,10 +30,10 @@ Partial Public Class Class_DRANERO_Teigha
 
 
                         ' Records without computed extents are skipped, and external references
-                        ' are skipped just below.
+                        ' and layouts are skipped just below.
                         If acBlkTblRec.Bounds IsNot Nothing = True Then
                             'il faut que cela ne soit pas un lien externe 
-                            If acBlkTblRec.IsFromExternalReference = False Then
+                            If acBlkTblRec.IsFromExternalReference = False AndAlso acBlkTblRec.IsLayout = False Then
 
                                 Using acBlkTblRec_2 As Teigha.DatabaseServices.BlockTableRecord =
                                 tr.GetObject(BTrId, Teigha.DatabaseServices.OpenMode.ForWrite)

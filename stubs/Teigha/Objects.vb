@@ -259,6 +259,11 @@ Namespace Teigha.DatabaseServices
                 Return Dyn
             End Get
         End Property
+        Public ReadOnly Property IsLayout As Boolean
+            Get
+                Return LayoutH <> 0
+            End Get
+        End Property
         Public ReadOnly Property HasAttributeDefinitions As Boolean
             Get
                 Return Entities().OfType(Of AttributeDefinition)().Any()
