@@ -188,10 +188,10 @@ Partial Public Class Class_DRANERO_Teigha
                                     For i_recepteur As Integer = 0 To MyDATAGRIDVIEW.Rows.Count - 1
                                         If Not MyDATAGRIDVIEW.Item("DRANERO-GROUPE", i_recepteur).Value = Nothing Then
                                             ' A row belongs to the group when its cell contains
-                                            ' the token followed by "/#/". The test is a substring
-                                            ' match, so token "G1" also matches a cell holding
-                                            ' "XG1/#/".
-                                            If MyDATAGRIDVIEW.Item("DRANERO-GROUPE", i_recepteur).Value.ToString.Contains(Str_MyGroupe & "/#/") Then
+                                            ' the whole token followed by "/#/". The token must
+                                            ' start an entry, so token "G1" does not match a cell
+                                            ' holding "XG1/#/".
+                                            If ("/" & MyDATAGRIDVIEW.Item("DRANERO-GROUPE", i_recepteur).Value.ToString.Replace(Chr(10), "")).Contains("/" & Str_MyGroupe & "/#/") Then
                                                 Dim Bool_ok_recepteur As Boolean = False
                                                 If MyDATAGRIDVIEW.Item("DRANERO-NOM_BLOC", i_recepteur).Value = Str_nom_bloc_recepteur Then
                                                     Bool_ok_recepteur = True
@@ -213,7 +213,7 @@ Partial Public Class Class_DRANERO_Teigha
                                                                 ' value from being appended twice. Example: receiver
                                                                 ' "A1" and emitter "B2" give "A1-B2"; a further
                                                                 ' emitter "b2" leaves it unchanged.
-                                                                If MyDATAGRIDVIEW.Item(Str_attribut_bloc_recepteur, i_recepteur).Value.ToString.ToUpper.Contains(MyDATAGRIDVIEW.Item(Str_attribut_bloc_emmeteur, i_emmeteur).Value.ToString.ToUpper) = False Then
+                                                                If ("-" & MyDATAGRIDVIEW.Item(Str_attribut_bloc_recepteur, i_recepteur).Value.ToString & "-").ToUpper.Contains("-" & MyDATAGRIDVIEW.Item(Str_attribut_bloc_emmeteur, i_emmeteur).Value.ToString.ToUpper & "-") = False Then
                                                                     If MyDATAGRIDVIEW.Item(Str_attribut_bloc_recepteur, i_recepteur).Value = "" Then
                                                                         MyDATAGRIDVIEW.Item(Str_attribut_bloc_recepteur, i_recepteur).Value = MyDATAGRIDVIEW.Item(Str_attribut_bloc_emmeteur, i_emmeteur).Value
                                                                     Else
@@ -288,7 +288,7 @@ Partial Public Class Class_DRANERO_Teigha
                                 If Str_MyGroupe <> "" Then
                                     For i_recepteur As Integer = 0 To MyDATAGRIDVIEW.Rows.Count - 1
                                         If Not MyDATAGRIDVIEW.Item("DRANERO-GROUPE", i_recepteur).Value = Nothing Then
-                                            If MyDATAGRIDVIEW.Item("DRANERO-GROUPE", i_recepteur).Value.ToString.Contains(Str_MyGroupe & "/#/") Then
+                                            If ("/" & MyDATAGRIDVIEW.Item("DRANERO-GROUPE", i_recepteur).Value.ToString.Replace(Chr(10), "")).Contains("/" & Str_MyGroupe & "/#/") Then
 
                                                 Dim Bool_ok_recepteur As Boolean = False
                                                 If MyDATAGRIDVIEW.Item("DRANERO-NOM_BLOC", i_recepteur).Value = Str_nom_bloc_recepteur Then
@@ -304,7 +304,7 @@ Partial Public Class Class_DRANERO_Teigha
                                                     Else ' déjà rempli ???
                                                         If Not MyDATAGRIDVIEW.Item(Str_attribut_bloc_recepteur, i_recepteur).Value = Nothing Then
                                                             If Not MyDATAGRIDVIEW.Item(Str_attribut_bloc_emmeteur, i_emmeteur).Value = Nothing Then
-                                                                If MyDATAGRIDVIEW.Item(Str_attribut_bloc_recepteur, i_recepteur).Value.ToString.ToUpper.Contains(MyDATAGRIDVIEW.Item(Str_attribut_bloc_emmeteur, i_emmeteur).Value.ToString.ToUpper) = False Then
+                                                                If ("-" & MyDATAGRIDVIEW.Item(Str_attribut_bloc_recepteur, i_recepteur).Value.ToString & "-").ToUpper.Contains("-" & MyDATAGRIDVIEW.Item(Str_attribut_bloc_emmeteur, i_emmeteur).Value.ToString.ToUpper & "-") = False Then
                                                                     If MyDATAGRIDVIEW.Item(Str_attribut_bloc_recepteur, i_recepteur).Value = "" Then
                                                                         MyDATAGRIDVIEW.Item(Str_attribut_bloc_recepteur, i_recepteur).Value = MyDATAGRIDVIEW.Item(Str_attribut_bloc_emmeteur, i_emmeteur).Value
                                                                     Else

@@ -210,6 +210,11 @@ Public Class Groupes_Zones_Tests
         Verifier_erreur(a.Play(), "Colonne INCONNUE absente de BD 1")
         a.Load_save(Save("DWG 1", "BD 1", "PUISSANCE", "", "TOTAL"))
         Verifier_erreur(a.Play(), "Merci de renseigner")
+
+        ' A group whose name ends with another group's name is a group of its own.
+        P.DataGridView_BD1("DRANERO-GROUPE", 4).Value = "XG2/#/"
+        Assert.True(f.Play())
+        Assert.Equal({"E1", "E1", "?"}, Colonne("REPERE").Skip(2))
     End Sub
 
     <Fact>
