@@ -19,7 +19,7 @@ Partial Public Class Class_DRANERO_Teigha
         boite_de_dialogue_liste_presentation.Load_DWG(db)
         If Bool_proposer_fenetre Then
             ' Cancelling the dialog exits before any column or row is added.
-            If boite_de_dialogue_liste_presentation.ShowDialog <> DialogResult.OK Then Exit Sub
+            If boite_de_dialogue_liste_presentation.ShowDialog <> DialogResult.OK Then boite_de_dialogue_liste_presentation.Dispose() : Exit Sub
         End If
         Ajouter_colonne_datagridview(MyDatagridview, "DRANERO-DWG", True, True)
         Ajouter_colonne_datagridview(MyDatagridview, "DRANERO-TYPE", True, True)
@@ -90,6 +90,7 @@ Partial Public Class Class_DRANERO_Teigha
                 lays?.Dispose()
             End Try
         End Using
+        boite_de_dialogue_liste_presentation.Dispose()
     End Sub
 
     Sub Liste_Layout_dans_Combobox(ByRef MyComboBox As ComboBox, ByRef db As Database)
@@ -174,9 +175,9 @@ Partial Public Class Class_DRANERO_Teigha
                 ' The returned values are read as X min, Y min, X max, Y max (indexes 0 to 3).
                 Tableau_bouding = Trt.Boundig_bloc_Handle(db, Handle_bloc)
             End Using
-            ' Any box whose four values add up to zero is skipped, not only an empty one; for
-            ' example -5, -5, 5, 5 also sums to 0 and gets no sheet.
-            If Not (Tableau_bouding(0) + Tableau_bouding(1) + Tableau_bouding(2) + Tableau_bouding(3) = 0) Then
+            ' Only a box whose four values are all zero is taken as empty and skipped; a box such
+            ' as -5, -5, 5, 5 still gets a sheet.
+            If Not (Tableau_bouding(0) = 0 AndAlso Tableau_bouding(1) = 0 AndAlso Tableau_bouding(2) = 0 AndAlso Tableau_bouding(3) = 0) Then
 
                 Création_une_presentation(My_dialog_cree_pres, db, lm, str_nom_folio, Tableau_bouding)
                 Nbr_presentation += 1

@@ -38,7 +38,7 @@ Public Class Presentations_Excel_Tests
         f.Bool_en_cours_d_importation = False
     End Sub
 
-    ''' <summary>DWG1 = Rep\plan.dwg with these paper layouts and one 100 x 50 CADRE reference every 200 units.</summary>
+    ''' <summary>DWG1 = Rep\plan.dwg with these paper layouts and one 100 x 50 CADRE reference every 200 units, the first centred on the origin.</summary>
     Private Shared Function Ouvrir_DWG1(Rep As String, Presentations() As String, Optional Cadres As Integer = 0) As List(Of String)
         Dim Poignees As New List(Of String)
         Dim db As New Database(True, True)
@@ -52,7 +52,7 @@ Public Class Presentations_Excel_Tests
             Cadre.AppendEntity(New Line(New Point3d(0, 0, 0), New Point3d(100, 50, 0)))
             Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
             For i = 0 To Cadres - 1
-                Dim br As New BlockReference(New Point3d(200 * i, 0, 0), id)
+                Dim br As New BlockReference(New Point3d(200 * i - 50, -25, 0), id)
                 ms.AppendEntity(br)
                 Poignees.Add(br.Handle.ToString)
             Next
@@ -106,8 +106,8 @@ Public Class Presentations_Excel_Tests
 
             Assert.True(Executer_ligne("Dialog_Nœud_creer_presentation_suivant_liste_bloc", "DWG 1", "GARDE", "MODELE", "False", "90"))
             Assert.Equal({"Folio 0", "Folio 1", "GARDE"}, Presentations_DWG1().OrderBy(Function(p) p).ToArray)
-            Assert.Equal(New Point2d(50, 25), Centre_fenetre("Folio 0"))
-            Assert.Equal(New Point2d(450, 25), Centre_fenetre("Folio 1"))
+            Assert.Equal(New Point2d(0, 0), Centre_fenetre("Folio 0"))
+            Assert.Equal(New Point2d(400, 0), Centre_fenetre("Folio 1"))
         Finally
             Vider()
         End Try
