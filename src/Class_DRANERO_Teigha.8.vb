@@ -419,10 +419,10 @@ suite:
                     sfd.Filter = "Fichiers DWG(*.dwg)|*.dwg"
                     sfd.InitialDirectory = Form_DRANERO_BrasaNix.STR_InitialDIRECTION()
                     If sfd.ShowDialog() = DialogResult.OK Then
-                        ' After this save-as the flag is still False, because it was set when
-                        ' db.Save failed. The path of the dialog passed in is updated to the new
-                        ' file.
+                        ' Once this save-as succeeds the flag is set back to True. The path of
+                        ' the dialog passed in is updated to the new file.
                         db.SaveAs(sfd.FileName, db.OriginalFileVersion)
+                        bool_pas_erreur_save = True
                         If OpenFileDialog_DWG Is Nothing = False Then
                             OpenFileDialog_DWG.FileName = sfd.FileName
                         End If
@@ -491,7 +491,11 @@ suite:
             ' all the others are gone.
             layoutManagerCurrentLayoutManagerCurrent.CreateLayout("DRANERO BRASANIX")
             Using Tables As DBDictionary = CType(db.LayoutDictionaryId.GetObject(OpenMode.ForRead), DBDictionary)
-                For Each Lay As DBDictionaryEntry In Tables
+                Dim entrees As New List(Of DBDictionaryEntry)
+                For Each entree As DBDictionaryEntry In Tables
+                    entrees.Add(entree)
+                Next
+                For Each Lay As DBDictionaryEntry In entrees
                     ' Names are uppercased before the comparison, so both kept layouts are matched
                     ' whatever their case. A layout that fails to delete is skipped without a
                     ' message.
@@ -505,6 +509,8 @@ suite:
                     End If
                 Next
             End Using
+
+            trx.Commit()
 
         End Using
 
@@ -641,6 +647,7 @@ suite:
                                     Using vp As Teigha.DatabaseServices.Viewport =
                                         CType(vpId.GetObject(OpenMode.ForRead),
                                               Teigha.DatabaseServices.Viewport)
+                                        ext.AddExtents(vp.GeometricExtents)
 
 
                                     End Using
@@ -723,6 +730,7 @@ suite:
 
                 End Using
             End Using
+            trans.Commit()
         End Using
 
     End Sub
@@ -750,6 +758,8 @@ suite:
                 pVpObj.Dispose()
 
             End Using
+
+            trans.Commit()
 
         End Using
 

@@ -116,8 +116,14 @@ Namespace Teigha.Geometry
 
     Public Structure Extents3d
         Private lo, hi As Point3d
+        Private ok As Boolean
         Public Sub New(min As Point3d, max As Point3d)
-            lo = min : hi = max
+            lo = min : hi = max : ok = True
+        End Sub
+        ''' Grows the box to hold other; a box made with no points takes other as it is.
+        Public Sub AddExtents(other As Extents3d)
+            If ok Then other = Union(Me, other).Value
+            lo = other.lo : hi = other.hi : ok = True
         End Sub
         Public ReadOnly Property MinPoint As Point3d
             Get
