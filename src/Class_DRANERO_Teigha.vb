@@ -49,34 +49,38 @@ Partial Public Class Class_DRANERO_Teigha
 
             Using DraneroTeigha As New LanraRel.Class_DRANERO_Teigha
                 Dim DB_QR_CODE As New Database
-                Dim Device As LayoutHelperDevice = Nothing
+                Try
+                    Dim Device As LayoutHelperDevice = Nothing
 
-                DraneroTeigha.Open_DWG(DB_QR_CODE, Str_file_QR_CODE, Nothing, False)
-                Dim Integer_Abscisse As Integer = 0
-                Dim Integer_Ordonnee As Integer = 0
+                    DraneroTeigha.Open_DWG(DB_QR_CODE, Str_file_QR_CODE, Nothing, False)
+                    Dim Integer_Abscisse As Integer = 0
+                    Dim Integer_Ordonnee As Integer = 0
 
-                ' Ren runs across the width, so it is the X coordinate. One pixel maps to one
-                ' drawing unit.
-                For Ren = 0 To My_image.Width - 1
-                    For Col = 0 To My_image.Height - 1
-                        ' Bitmap rows count downward but drawing Y grows upward, so rows are
-                        ' flipped. With Height 25, row 0 becomes Y 24 and row 24 becomes Y 0.
-                        Integer_Ordonnee = My_image.Height - 1 - Col
-                        ' Only pure opaque white is skipped. Any other colour, including grey
-                        ' anti-aliasing or transparent pixels, gets a block.
-                        If My_image.GetPixel(Ren, Col).Name.ToString <> "ffffffff" Then
-                            Dim Point_de_base As New Point3d(Ren, Integer_Ordonnee, 0)
-                            ' Each call opens and commits its own transaction. If the template has
-                            ' no "PIXEL" block, or no layer "0", the empty Catch in that routine
-                            ' swallows the error and the pixel is left out without notice.
-                            Str_HANDLE_Insertion_Bloc_DYNAMIQUE_Model_Space(DB_QR_CODE, "PIXEL", "0", "0", 1, Point_de_base)
-                        End If
+                    ' Ren runs across the width, so it is the X coordinate. One pixel maps to one
+                    ' drawing unit.
+                    For Ren = 0 To My_image.Width - 1
+                        For Col = 0 To My_image.Height - 1
+                            ' Bitmap rows count downward but drawing Y grows upward, so rows are
+                            ' flipped. With Height 25, row 0 becomes Y 24 and row 24 becomes Y 0.
+                            Integer_Ordonnee = My_image.Height - 1 - Col
+                            ' Only pure opaque white is skipped. Any other colour, including grey
+                            ' anti-aliasing or transparent pixels, gets a block.
+                            If My_image.GetPixel(Ren, Col).Name.ToString <> "ffffffff" Then
+                                Dim Point_de_base As New Point3d(Ren, Integer_Ordonnee, 0)
+                                ' Each call opens and commits its own transaction. If the template has
+                                ' no "PIXEL" block, or no layer "0", the empty Catch in that routine
+                                ' swallows the error and the pixel is left out without notice.
+                                Str_HANDLE_Insertion_Bloc_DYNAMIQUE_Model_Space(DB_QR_CODE, "PIXEL", "0", "0", 1, Point_de_base)
+                            End If
+                        Next
                     Next
-                Next
-                ' Saved in the same file version as the template.
-                DB_QR_CODE.SaveAs(Str_file_name, DB_QR_CODE.OriginalFileVersion)
-                ' Opens the result with whatever program is associated with its extension.
-                System.Diagnostics.Process.Start(Str_file_name)
+                    ' Saved in the same file version as the template.
+                    DB_QR_CODE.SaveAs(Str_file_name, DB_QR_CODE.OriginalFileVersion)
+                    ' Opens the result with whatever program is associated with its extension.
+                    System.Diagnostics.Process.Start(Str_file_name)
+                Finally
+                    DB_QR_CODE.Dispose()
+                End Try
 
             End Using
         End If
@@ -300,8 +304,8 @@ Partial Public Class Class_DRANERO_Teigha
     Private Sub Verification_position(ByRef db As Database, ByVal Str_nom_bloc_a_verifier As String, ByVal Position As Point3d, ByVal Rotation As Double, ByVal Scale As Scale3d, ByVal Str_Handle As String)
         Using tr As Transaction = db.TransactionManager.StartTransaction
             Using bt As BlockTable = db.BlockTableId.GetObject(OpenMode.ForRead)
-                ' Searches the current space, and the markers are added to it too.
-                Using btrSpace As BlockTableRecord = CType(db.CurrentSpaceId.GetObject(OpenMode.ForWrite, False, True), BlockTableRecord)
+                ' Searches model space, and the markers are added to it too.
+                Using btrSpace As BlockTableRecord = CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForWrite, False, True), BlockTableRecord)
                     Using btrSpaceEnum As BlockTableRecordEnumerator = btrSpace.GetEnumerator
                         While btrSpaceEnum.MoveNext
                             Try
@@ -403,7 +407,7 @@ Partial Public Class Class_DRANERO_Teigha
                 ' Runs from the drawing origin to the insertion point, so a small marker far from
                 ' the origin can still be found.
                 Using IngLine As New Line(New Point3d(0, 0, 0), New Point3d(Position.X, Position.Y, 0))
-                    Using btrSpace As BlockTableRecord = CType(db.CurrentSpaceId.GetObject(OpenMode.ForWrite), BlockTableRecord)
+                    Using btrSpace As BlockTableRecord = CType(tr.GetObject(CType(tr.GetObject(db.BlockTableId, OpenMode.ForRead), BlockTable)(BlockTableRecord.ModelSpace), OpenMode.ForWrite), BlockTableRecord)
                         Dim objID_CIRCLE As ObjectId = btrSpace.AppendEntity(cirPoly)
 
                         Using forMonCalque As Circle = CType(tr.GetObject(objID_CIRCLE, OpenMode.ForWrite), Circle)
