@@ -684,8 +684,8 @@ Public Class Class_Outils_Schema
                                     End Using
                                 End If
                             End Using
-                        Catch
-
+                        Catch ex As System.Exception
+                            MsgBox(ex.Message)
                         End Try
                     Next
                 End Using
@@ -1186,7 +1186,7 @@ Public Class Class_Outils_Schema
     Private Sub Trie_Colonne_X_et_Y_Liste_Element(ByRef My_DataGridView_Liste_Element As DataGridView)
         Dim table As Object = New DataTable
         Try
-            table.Columns.Add("0", GetType(System.Char))
+            table.Columns.Add("0", GetType(System.String))
             table.Columns.Add("1", GetType(System.Double))
         Catch ex As Teigha.Runtime.Exception
             ' Display exception message to the user
@@ -1204,7 +1204,7 @@ Public Class Class_Outils_Schema
             table.Rows.Add(My_DataGridView_Liste_Element.Item("Column_HANDEL", j).Value, My_DataGridView_Liste_Element.Item("Column_X", j).Value, My_DataGridView_Liste_Element.Item("Column_Y", j).Value, My_DataGridView_Liste_Element.Item("Column_Repere", j).Value, My_DataGridView_Liste_Element.Item("Column_Nom", j).Value, My_DataGridView_Liste_Element.Item("Column_Equivalence", j).Value)
         Next
         'Trie sur valeur Y
-        table.DefaultView.Sort = "Column_X, Column_Y"
+        table.DefaultView.Sort = "[1], [2]"
 
         My_DataGridView_Liste_Element.DataSource = table
     End Sub
@@ -1596,7 +1596,7 @@ Public Class Class_Outils_Schema
         'Récupération de tous les folios
         'Création d'une présentation pour chaque folio
 
-        If My_DataGridView_Liste_Element.RowCount > 1 Then
+        If My_DataGridView_Liste_Element.RowCount > 0 Then
             Création_des_presentations_en_fonction_block_modele_space(db, lm, MyCombobox, My_DataGridView_Liste_Element)
 
         Else
@@ -1623,9 +1623,9 @@ Public Class Class_Outils_Schema
                 Bounding_bloc = ExtractModel.Boundig_bloc_Handle(db, str_handle)
             End Using
             Dim str_equivalence As String = DataGridView_Liste_Element.Item("Column_Equivalence", j).Value
-            ' Four zero coordinates mean no box was found for the handle. The test is on the sum,
-            ' so a box whose coordinates cancel out, such as (-10, 0, 10, 0), is skipped too.
-            If Not Bounding_bloc(0) + Bounding_bloc(1) + Bounding_bloc(2) + Bounding_bloc(3) = 0 Then
+            ' Four zero coordinates mean no box was found for the handle. A box whose coordinates
+            ' cancel out, such as (-10, 0, 10, 0), still gets a layout.
+            If Not (Bounding_bloc(0) = 0 AndAlso Bounding_bloc(1) = 0 AndAlso Bounding_bloc(2) = 0 AndAlso Bounding_bloc(3) = 0) Then
 
                 If Not str_handle = "" Then
                     If str_equivalence = "Repère - Folios" Or str_equivalence = "Repère - Page de garde" Then 'Cas d'un folio (Page de garde pour info annexe)
