@@ -185,12 +185,12 @@ Public Class Class_PDF : Implements IDisposable
     End Function
 
     ''' <summary>
-    ''' On Error Resume Next skips any failing statement and carries on with the next one. The
+    ''' Any failing statement ends the export and the result is False. The
     ''' result is set to True once the end of the export block is reached.
     ''' </summary>
     Public Function Export_All_Folios_PDF_NOEUD_PDF(ByVal db As Database, ByVal outputFile As String, ByVal Pdf_width As Double, ByVal Pdf_height As Double, ByVal MyDatagridview As DataGridView, My_dialog_Noeud_creer_pdf_presentations As Dialog_Nœud_Creer_PDF_presentation, str_Nom_presentation_a_imprimer As String) As Boolean
         'ATTENTION LES FOLIOS NOMMES NONE NE SERONT PAS IMPRIMER
-        On Error Resume Next
+        On Error GoTo Erreur_export_folios
         Export_All_Folios_PDF_NOEUD_PDF = False
         Dim My_class_outils As New Class_Outils
         ' A file that is already open is not overwritten. A message is shown and the result stays
@@ -324,6 +324,7 @@ Public Class Class_PDF : Implements IDisposable
 
                                     ' If every requested layout was removed above, sc is empty
                                     ' here.
+                                    If sc.Count = 0 Then Exit Function
                                     pdfParams.Layouts = sc
                                     Dim layoutCount As Integer =
                                 Math.Max(1, sc.Count)
@@ -360,6 +361,9 @@ Public Class Class_PDF : Implements IDisposable
         Else
             MsgBox("Fichier PDF en cours d'utilisation", MsgBoxStyle.Information, "Lecture seule")
         End If
+        Exit Function
+Erreur_export_folios:
+        Export_All_Folios_PDF_NOEUD_PDF = False
 
 
     End Function
@@ -368,7 +372,7 @@ Public Class Class_PDF : Implements IDisposable
     ''' Same export as above, limited to the single named layout.
     ''' </summary>
     Public Function Export_Presentation_PDF(ByVal db As Database, ByVal outputFile As String, ByVal Pdf_width As Double, ByVal Pdf_height As Double, str_Nom_presentation_a_imprimer As String) As Boolean
-        On Error Resume Next
+        On Error GoTo Erreur_export_presentation
         Export_Presentation_PDF = False
         Dim My_class_outils As New Class_Outils
         If Not My_class_outils.FileInUse(outputFile) Then
@@ -446,14 +450,17 @@ Public Class Class_PDF : Implements IDisposable
                                             psv.SetCurrentStyleSheet(plotSet,
                                                                  styleSheets(index))
                                         Else
-                                            Dim pppsi As PlotSettings
-                                            pppsi = DirectCast(t.GetObject(item.Value, OpenMode.ForRead), PlotSettings)
-                                            Pdf_width = pppsi.PlotPaperSize.X
-                                            Pdf_height = pppsi.PlotPaperSize.Y
+                                            If str_Nom_presentation_a_imprimer = item.Key.ToString Then
+                                                Dim pppsi As PlotSettings
+                                                pppsi = DirectCast(t.GetObject(item.Value, OpenMode.ForRead), PlotSettings)
+                                                Pdf_width = pppsi.PlotPaperSize.X
+                                                Pdf_height = pppsi.PlotPaperSize.Y
+                                            End If
                                         End If
 
                                     Next
 
+                                    If sc.Count = 0 Then Exit Function
                                     pdfParams.Layouts = sc
                                     Dim layoutCount As Integer =
                                 Math.Max(1, sc.Count)
@@ -487,6 +494,9 @@ Public Class Class_PDF : Implements IDisposable
         Else
             MsgBox("Fichier PDF en cours d'utilsiation", MsgBoxStyle.Information, "Lecture seul")
         End If
+        Exit Function
+Erreur_export_presentation:
+        Export_Presentation_PDF = False
 
 
     End Function
