@@ -115,11 +115,12 @@ Partial Public Class Dialog_Etude_electrique_USER
                 Dim data() = Str_valeur_save.Split(vbCr)
 
 
-                RichTextBox_commentaire.Text = data(1).Replace(vbLf, "")
+                RichTextBox_commentaire.Text = If(data(1).StartsWith(vbLf), data(1).Substring(1), data(1))
 
-                ' A saved count of 1 leaves the table as it stands, with no clear and no resize,
-                ' so the DATA lines then fill whatever rows already exist.
-                If data(2).Replace(vbLf, "") <> 1 Then
+                ' The table is cleared and resized to the saved count, so the DATA lines fill
+                ' exactly that many rows. A saved count of 0 leaves it empty.
+                DataGridView_correspondance.Rows.Clear()
+                If data(2).Replace(vbLf, "") <> 0 Then
                     Dim Int_nombre_ligne_correspondance As Integer
                     'on met_a_jourle tableau de correspondance
                     Int_nombre_ligne_correspondance = CInt(data(2).Replace(vbLf, ""))

@@ -468,6 +468,15 @@ Public Class Fonctions_existantes_Tests
     End Sub
 
     <Fact>
+    Public Sub Comparaison_recharge_un_commentaire_sur_deux_lignes_et_une_seule_correspondance()
+        Using f As New Dialog_Etude_electrique_USER
+            f.Load_save(String.Join(vbCrLf, "V0.1", "Portes" & vbLf & "du plan", "1", "#DATA-1#True", "#DATA-2#REPERE", "#DATA-3#REPERE"))
+            Assert.Equal("Portes" & vbLf & "du plan", f.RichTextBox_commentaire.Text)
+            Voir(f.DataGridView_correspondance, "Column_attributs_DWG1:REPERE")
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Comparaison_verifie_corrige_dans_les_deux_sens_et_enregistre()
         Dim Fic2 = Comparer(
         Sub(f)
