@@ -264,10 +264,6 @@ Partial Public Class Dialog_Etude_electrique_USER
 
         Vérifier_Deux_datagridview(Mydatagridview_DWG1, Mydatagridview_DWG2, STR_REPERE_DWG1, STR_REPERE_DWG2, Str_valeur_unique, Str_nom_colonne_correspondance_DWG1, Str_nom_colonne_correspondance_DWG2)
 
-        ' This stays True while both grids are being rebuilt and is cleared once synchronisation
-        ' has finished.
-        Bool_en_cours_d_importation = True
-
         ' Each pair number is used once and then incremented, so every real row ends up sharing
         ' its number with exactly one row of the other grid. For example, DWG1 references A,B and
         ' DWG2 references B,C give A=0 with a DWG2 placeholder, B=1 in both grids, and C=2 with a
@@ -281,6 +277,10 @@ Partial Public Class Dialog_Etude_electrique_USER
         If Mydatagridview_DWG2.Rows.Count = 0 Then Exit Sub
         If Mydatagridview_DWG1.Columns.Count = 0 Then Exit Sub
         If Mydatagridview_DWG2.Columns.Count = 0 Then Exit Sub
+
+        ' This stays True while both grids are being rebuilt and is cleared once synchronisation
+        ' has finished.
+        Bool_en_cours_d_importation = True
 
 
         Using new_Class_DRANERO_Teigha As New Class_DRANERO_Teigha
