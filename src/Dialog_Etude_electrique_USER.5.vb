@@ -401,9 +401,9 @@ Partial Public Class Dialog_Etude_electrique_USER
             If Not DWG_TEMP Is Nothing Then
                 If Not DWG_TEMP.Filename = "" Then
 
-                    ' The column name is read from DataGridView_DWG1 at the column index of the
-                    ' DWG2 event, which assumes both grids share column order.
-                    If Vérifier_si_colonne_repere(DataGridView_DWG1.Columns(e.ColumnIndex).Name) Then
+                    ' The column name is read from DataGridView_DWG2, the grid that raised the
+                    ' event.
+                    If Vérifier_si_colonne_repere(DataGridView_DWG2.Columns(e.ColumnIndex).Name) Then
                         ' An identifier edit can change which rows match, so identifiers are
                         ' updated and every row checked again; any other edit re-checks only the
                         ' edited row.
