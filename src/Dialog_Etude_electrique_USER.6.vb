@@ -77,6 +77,7 @@ Partial Public Class Dialog_Etude_electrique_USER
                 If My_DataGridView.Columns(Index_column).Name.Contains("DRANERO") = False Then
                     If My_DataGridView.Item(Index_column, i_ligne).Style.BackColor = Color.LightYellow Then
                         bool_delete_ok = True
+                        bool_tenant_trouver = True
                     End If
                 End If
 
@@ -129,7 +130,7 @@ Partial Public Class Dialog_Etude_electrique_USER
     ''' shows the cell's tooltip, which carries the other drawing's value, above the action.
     ''' </summary>
     Private Sub ContextMenuStrip_clique_droit__DWG1_Opening(sender As Object, e As CancelEventArgs) Handles ContextMenuStrip_clique_droit__DWG1.Opening
-        If Not DataGridView_DWG1.SelectedCells(0) Is Nothing Then
+        If DataGridView_DWG1.SelectedCells.Count > 0 Then
             If DataGridView_DWG1.SelectedCells(0).Style.BackColor = Color.LightSalmon Then
                 If DataGridView_DWG1.Columns(DataGridView_DWG1.SelectedCells(0).ColumnIndex).ReadOnly = False Then
                     ToolStripMenuItem_DWG1.Visible = True
@@ -152,7 +153,7 @@ Partial Public Class Dialog_Etude_electrique_USER
     End Sub
 
     Private Sub ContextMenuStrip_clique_droit__DWG2_Opening(sender As Object, e As CancelEventArgs) Handles ContextMenuStrip_clique_droit__DWG2.Opening
-        If Not DataGridView_DWG2.SelectedCells(0) Is Nothing Then
+        If DataGridView_DWG2.SelectedCells.Count > 0 Then
             If DataGridView_DWG2.SelectedCells(0).Style.BackColor = Color.LightSalmon Then
                 If DataGridView_DWG2.Columns(DataGridView_DWG2.SelectedCells(0).ColumnIndex).ReadOnly = False Then
                     ToolStripMenuItem_DWG2.Visible = True
@@ -470,7 +471,7 @@ Partial Public Class Dialog_Etude_electrique_USER
 
     Private Sub ListBox_carnet_cables_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox_carnet_cables.SelectedIndexChanged
         ' The chosen column name is written into the first selected cell of the mapping grid.
-        If Not DataGridView_correspondance.SelectedCells(0) Is Nothing Then
+        If DataGridView_correspondance.SelectedCells.Count > 0 Then
             DataGridView_correspondance.SelectedCells(0).Value = ListBox_carnet_cables.SelectedItem
         End If
     End Sub
@@ -481,7 +482,7 @@ Partial Public Class Dialog_Etude_electrique_USER
 
     Private Sub ListBox_vérification_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox_vérification.SelectedIndexChanged
         ' The chosen column name is written into the first selected cell of the mapping grid.
-        If Not DataGridView_correspondance.SelectedCells(0) Is Nothing Then
+        If DataGridView_correspondance.SelectedCells.Count > 0 Then
             DataGridView_correspondance.SelectedCells(0).Value = ListBox_vérification.SelectedItem
         End If
     End Sub
@@ -535,7 +536,7 @@ Partial Public Class Dialog_Etude_electrique_USER
                 Mise_a_jour_liste_colonne_LISTEBOX(ListBox_vérification, DataGridView_DWG2)
             End If
 
-            Label_Nbr_fichier_1.Text = Nbr_element_cocher(CheckedListBox_liste_bloc_DWG1) & " Sélectioné(s)"
+            Label_Nbr_fichier_1.Text = Nbr_element_cocher(CheckedListBox_liste_bloc_DWG1) + If(e.NewValue <> CheckState.Unchecked, 1, 0) - If(e.CurrentValue <> CheckState.Unchecked, 1, 0) & " Sélectioné(s)"
 
         End If
     End Sub
