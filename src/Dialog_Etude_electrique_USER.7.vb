@@ -252,6 +252,9 @@ Partial Public Class Dialog_Etude_electrique_USER
                         Load_Save_only_fichier_2(Str_save)
                         bool_annuler_verification = False
                         Vérifier_Deux_datagridview(DataGridView_DWG1, DataGridView_DWG2, STR_VAR_Name_Colonne_REPERE_DWG1, STR_VAR_Name_Colonne_REPERE_DWG2, -1, "Column_attributs_DWG1", "Column_attributs_DWG2")
+                    Else
+                        Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture impossible du fichier " & OpenFileDialog_DWG.FileNames(I_cpt_fichier_verif), Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
+                        Continue For
                     End If
                 End Using
                 '--------------'verifications option validées
@@ -346,10 +349,9 @@ Partial Public Class Dialog_Etude_electrique_USER
                         oui_reset = True
                     End If
                     If oui_reset = True Then
-                        ' A tenant is counted if it is not already found as a substring of the
-                        ' joined text. For example, once "A12" is listed, a later "A1" is not
-                        ' counted again.
-                        If Not Str_Tenant.Contains(DataGridView_DWG1.Item(9, I_cpt_cable_row).Value) Then
+                        ' A tenant is counted if it is not already one of the listed lines.
+                        ' For example, once "A12" is listed, a later "A1" is still counted.
+                        If Not (Str_Tenant & vbCrLf).Contains(vbCrLf & DataGridView_DWG1.Item(9, I_cpt_cable_row).Value & vbCrLf) Then
                             Str_Tenant = Str_Tenant & vbCrLf & DataGridView_DWG1.Item(9, I_cpt_cable_row).Value
                             Nbr_tenant_different += 1
                         End If
@@ -422,6 +424,9 @@ Partial Public Class Dialog_Etude_electrique_USER
                     Load_Save_only_fichier_2(Str_save)
                     bool_annuler_verification = False
                     Vérifier_Deux_datagridview(DataGridView_DWG1, DataGridView_DWG2, STR_VAR_Name_Colonne_REPERE_DWG1, STR_VAR_Name_Colonne_REPERE_DWG2, -1, "Column_attributs_DWG1", "Column_attributs_DWG2")
+                Else
+                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture impossible du fichier " & OpenFileDialog_DWG.FileNames(I_cpt_fichier_verif), Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
+                    Continue For
                 End If
             End Using
             '--------------'verifications option validées
@@ -437,6 +442,7 @@ Partial Public Class Dialog_Etude_electrique_USER
             Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑↑", Form_DRANERO_BrasaNix.Type_Couleur_texte.Vert)
 
         Next
+        int_row_en_cours_verification = -1
     End Sub
     Private Sub ToolStripButton_actu_tableau_Click(sender As Object, e As EventArgs) Handles ToolStripButton_actu_tableau.Click
         Actualiser_tableau_1()
