@@ -354,11 +354,10 @@ Public Class Dialog_Insertion_Bloc
                                             Dim btr2 As BlockTableRecord = DirectCast(t(BlockTableRecord.ModelSpace).GetObject(OpenMode.ForWrite), BlockTableRecord)
                                             Dim dic As DBDictionary = DirectCast(btr2.Database.GroupDictionaryId.GetObject(OpenMode.ForWrite), DBDictionary)
                                             Dim grp As Group = New Group()
-                                            ' The new group is stored under the fixed dictionary
-                                            ' key "OdaGroup". The lookup in
-                                            ' Bool_Ajouter_bloc_a_un_groupe goes by grp.Name, not
-                                            ' by this key.
-                                            dic.SetAt("OdaGroup", grp)
+                                            ' The new group is stored under its own name as the
+                                            ' dictionary key. The lookup in
+                                            ' Bool_Ajouter_bloc_a_un_groupe goes by grp.Name.
+                                            dic.SetAt(Str_Nom_Groupe, grp)
                                             grp.Name = Str_Nom_Groupe
                                             grp.Selectable = True
                                             grp.Append(item.ObjectId)
@@ -630,7 +629,9 @@ Public Class Dialog_Insertion_Bloc
             For i = 0 To DataGridView_BD1.RowCount - 1
 
                 If DataGridView_BD1.Item(int_column, i).Value = str_type_selectionne Then
+                    Bool_en_cours_d_importation = True
                     DataGridView_BD1.Item(Column_CHECK.Index, i).Value = False
+                    Bool_en_cours_d_importation = False
                 End If
             Next
         End If
