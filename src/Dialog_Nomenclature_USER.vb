@@ -703,9 +703,12 @@ Public Class Dialog_Nomenclature_USER
                 System.GC.Collect()
                 System.GC.WaitForPendingFinalizers()
                 DWG_TEMP.Save()
+                Dim Str_fichier_temp As String = DWG_TEMP.Filename
+                DWG_TEMP.Dispose()
+                DWG_TEMP = Nothing
                 ' The saved temporary drawing is opened with the program associated with dwg
                 ' files.
-                Process.Start(DWG_TEMP.Filename)
+                Process.Start(Str_fichier_temp)
             End If
         Else
             Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Annulation ouverture fichier", Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
