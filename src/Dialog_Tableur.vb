@@ -158,7 +158,7 @@ Public Class Dialog_Tableur
 
     ''' <summary>
     ''' Closing is raised before FormClosing. DialogResult is set and the external log box is
-    ''' detached before the save prompt runs, even if that prompt then cancels the close.
+    ''' detached before the save prompt runs, and reattached if that prompt cancels the close.
     ''' </summary>
     Private Sub Dialog_Tableur_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
         Creer_save()
@@ -172,6 +172,7 @@ Public Class Dialog_Tableur
             ' A False result from Save_DWG cancels the close and keeps the window open.
             If My.Forms.Form_DRANERO_BrasaNix.Save_DWG(My.Forms.Form_DRANERO_BrasaNix.DWG1, True) = False Then e.Cancel = True
         End If
+        If e.Cancel = True Then My.Forms.Form_DRANERO_BrasaNix.RichTextBox_Externe = Me.RichTextBox_Info_Commande_2
 
     End Sub
 
@@ -706,6 +707,7 @@ Public Class Dialog_Tableur
             Next
 
         End If
+        dialog_boite_de_dial.Dispose()
 
     End Sub
 
@@ -745,10 +747,11 @@ Public Class Dialog_Tableur
 
     Private Sub InformationsGroupesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformationsGroupesToolStripMenuItem.Click
         For i = 0 To DataGridView_BD1.Rows.Count - 1
-            Dim Class_Attributs As New Class_Attributs
-            ' Runs once per row, each time with a fresh helper, and sizes the columns only after
-            ' the last row.
-            Class_Attributs.Récupérer_information_groupe(DataGridView_BD1, i, My.Forms.Form_DRANERO_BrasaNix.DWG1)
+            Using Class_Attributs As New Class_Attributs
+                ' Runs once per row, each time with a fresh helper, and sizes the columns only after
+                ' the last row.
+                Class_Attributs.Récupérer_information_groupe(DataGridView_BD1, i, My.Forms.Form_DRANERO_BrasaNix.DWG1)
+            End Using
         Next
         DataGridView_BD1.AutoResizeColumns()
     End Sub
@@ -941,6 +944,11 @@ Public Class Dialog_Tableur
         End If
 
         Using Class_DRANERO_Teigha As New Class_DRANERO_Teigha
+
+            If Class_DRANERO_Teigha.Verification_presence_colonne(DataGridView_BD1, "DRANERO-NOM_BLOC") = False Then
+                Maj_texte_information_logiciel("Erreur aucun bloc présent dans le tableur", Type_Couleur_texte.Rouge)
+                Exit Sub
+            End If
 
             Using Class_DRANERO_Teigha_2 As New Class_DRANERO_Teigha
                 ' The loop below writes into "DRANERO-TEXTE-BLOCS" by name, so that column is
