@@ -153,106 +153,107 @@ Public Class Dialog_VBA_ouvrir_dossier
         End If
 
 
-        Dim class_at As New Class_Attributs
+        Using class_at As New Class_Attributs
 
-        ' In create mode the dialog itself is shown and the settings are saved instead of being
-        ' run. Validation is skipped in this mode.
-        If CheckBox_afficher_creer_plugins.Checked = True Then
-            Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture créer plugin", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
-            If Me.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Call Creer_save()
-                Call Form_DRANERO_BrasaNix.Save_plugin_depuis_fonction(Me.Name, Me.Text, Str_save)
-            End If
-            Return test_play
-        End If
-
-        If RadioButton_exporter_attribut.Checked = True Then
-            For i As Integer = 0 To CheckedListBox_liste_bloc_DWG1.Items.Count - 1
-                If CheckedListBox_liste_bloc_DWG1.GetItemChecked(i) = True Then
-                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Attributs DWG 1", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
-                    class_at.Importer_Datagrdiview_ATTRIBUT_ESPACE_MODEL(Form_DRANERO_BrasaNix.DataGridView_BD1, Form_DRANERO_BrasaNix.DWG1, CheckedListBox_liste_bloc_DWG1.Items(i), "DWG 1", "")
+            ' In create mode the dialog itself is shown and the settings are saved instead of being
+            ' run. Validation is skipped in this mode.
+            If CheckBox_afficher_creer_plugins.Checked = True Then
+                Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Ouverture créer plugin", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+                If Me.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    Call Creer_save()
+                    Call Form_DRANERO_BrasaNix.Save_plugin_depuis_fonction(Me.Name, Me.Text, Str_save)
                 End If
-            Next
-            If CheckBox_utiliser_deuxieme_DWG.Checked = True Then
-                For i As Integer = 0 To CheckedListBox_liste_bloc_DWG2.Items.Count - 1
-                    If CheckedListBox_liste_bloc_DWG2.GetItemChecked(i) = True Then
-                        Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Attributs DWG 2", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
-                        class_at.Importer_Datagrdiview_ATTRIBUT_ESPACE_MODEL(Form_DRANERO_BrasaNix.DataGridView_BD2, Form_DRANERO_BrasaNix.DWG2, CheckedListBox_liste_bloc_DWG2.Items(i), "DWG 2", "")
+                Return test_play
+            End If
+
+            If RadioButton_exporter_attribut.Checked = True Then
+                For i As Integer = 0 To CheckedListBox_liste_bloc_DWG1.Items.Count - 1
+                    If CheckedListBox_liste_bloc_DWG1.GetItemChecked(i) = True Then
+                        Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Attributs DWG 1", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+                        class_at.Importer_Datagrdiview_ATTRIBUT_ESPACE_MODEL(Form_DRANERO_BrasaNix.DataGridView_BD1, Form_DRANERO_BrasaNix.DWG1, CheckedListBox_liste_bloc_DWG1.Items(i), "DWG 1", "")
                     End If
                 Next
-            End If
-            If CheckBox_importer_groupe.Checked = True Then
-
                 If CheckBox_utiliser_deuxieme_DWG.Checked = True Then
-                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Groupe DWG 2", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
-                    class_at.Importer_Information_groupe(Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DataGridView_BD2, True, True)
+                    For i As Integer = 0 To CheckedListBox_liste_bloc_DWG2.Items.Count - 1
+                        If CheckedListBox_liste_bloc_DWG2.GetItemChecked(i) = True Then
+                            Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Attributs DWG 2", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+                            class_at.Importer_Datagrdiview_ATTRIBUT_ESPACE_MODEL(Form_DRANERO_BrasaNix.DataGridView_BD2, Form_DRANERO_BrasaNix.DWG2, CheckedListBox_liste_bloc_DWG2.Items(i), "DWG 2", "")
+                        End If
+                    Next
+                End If
+                If CheckBox_importer_groupe.Checked = True Then
+
+                    If CheckBox_utiliser_deuxieme_DWG.Checked = True Then
+                        Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Groupe DWG 2", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+                        class_at.Importer_Information_groupe(Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DataGridView_BD2, True, True)
+                    End If
+
+                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Groupe DWG 1", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+                    class_at.Importer_Information_groupe(Form_DRANERO_BrasaNix.DWG1, Form_DRANERO_BrasaNix.DataGridView_BD1, True, True)
+                End If
+                If CheckBox_importer_blocs_dynamiques.Checked = True Then
+                    If CheckBox_utiliser_deuxieme_DWG.Checked = True Then
+                        Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Information dynamique DWG 2", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+                        class_at.Importer_Information_Dynamique(Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DataGridView_BD2)
+                    End If
+                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Information dynamique DWG 1", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
+                    class_at.Importer_Information_Dynamique(Form_DRANERO_BrasaNix.DWG1, Form_DRANERO_BrasaNix.DataGridView_BD1)
                 End If
 
-                Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Groupe DWG 1", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
-                class_at.Importer_Information_groupe(Form_DRANERO_BrasaNix.DWG1, Form_DRANERO_BrasaNix.DataGridView_BD1, True, True)
-            End If
-            If CheckBox_importer_blocs_dynamiques.Checked = True Then
-                If CheckBox_utiliser_deuxieme_DWG.Checked = True Then
-                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Information dynamique DWG 2", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
-                    class_at.Importer_Information_Dynamique(Form_DRANERO_BrasaNix.DWG2, Form_DRANERO_BrasaNix.DataGridView_BD2)
-                End If
-                Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Importation Information dynamique DWG 1", Form_DRANERO_BrasaNix.Type_Couleur_texte.Noir)
-                class_at.Importer_Information_Dynamique(Form_DRANERO_BrasaNix.DWG1, Form_DRANERO_BrasaNix.DataGridView_BD1)
-            End If
+                ' The macro path is the resolved folder plus the first checked workbook name. Any
+                ' further checked macros are ignored, and the folder must end with "\" for the join to
+                ' work.
+                Dim Str_path_excel As String = TextBox_path_excel.Text
+                Str_path_excel = Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(Str_path_excel)
+                For i As Integer = 0 To CheckedListBox_liste_MACRO.Items.Count - 1
+                    If CheckedListBox_liste_MACRO.GetItemChecked(i) = True Then
+                        Str_path_excel = Str_path_excel & CheckedListBox_liste_MACRO.Items(i)
+                        Exit For
+                    End If
+                Next
 
-            ' The macro path is the resolved folder plus the first checked workbook name. Any
-            ' further checked macros are ignored, and the folder must end with "\" for the join to
-            ' work.
-            Dim Str_path_excel As String = TextBox_path_excel.Text
-            Str_path_excel = Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(Str_path_excel)
-            For i As Integer = 0 To CheckedListBox_liste_MACRO.Items.Count - 1
-                If CheckedListBox_liste_MACRO.GetItemChecked(i) = True Then
-                    Str_path_excel = Str_path_excel & CheckedListBox_liste_MACRO.Items(i)
-                    Exit For
-                End If
-            Next
+                '------------------------------------------------------'
+                ' TYPE DE FICHIER A EXPORTER
+                Dim path_excel_vba_choisie As String = ""
+                If RadioButton_excel_comme_le_dwg.Checked = False Then
 
-            '------------------------------------------------------'
-            ' TYPE DE FICHIER A EXPORTER
-            Dim path_excel_vba_choisie As String = ""
-            If RadioButton_excel_comme_le_dwg.Checked = False Then
-
-                Form_DRANERO_BrasaNix.SaveFileDialog_Excel_XLSX_MACRO.InitialDirectory = Form_DRANERO_BrasaNix.STR_InitialDIRECTION()
-                If Form_DRANERO_BrasaNix.SaveFileDialog_Excel_XLSX_MACRO.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    If MsgBox("Confirmer l'EXPORTATION des attributs vers le fichier : " & Form_DRANERO_BrasaNix.SaveFileDialog_Excel_XLSX_MACRO.FileName, MsgBoxStyle.YesNo, "EXPORTATION") = MsgBoxResult.Yes Then
-                        path_excel_vba_choisie = Form_DRANERO_BrasaNix.SaveFileDialog_Excel_XLSX_MACRO.FileName
+                    Form_DRANERO_BrasaNix.SaveFileDialog_Excel_XLSX_MACRO.InitialDirectory = Form_DRANERO_BrasaNix.STR_InitialDIRECTION()
+                    If Form_DRANERO_BrasaNix.SaveFileDialog_Excel_XLSX_MACRO.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        If MsgBox("Confirmer l'EXPORTATION des attributs vers le fichier : " & Form_DRANERO_BrasaNix.SaveFileDialog_Excel_XLSX_MACRO.FileName, MsgBoxStyle.YesNo, "EXPORTATION") = MsgBoxResult.Yes Then
+                            path_excel_vba_choisie = Form_DRANERO_BrasaNix.SaveFileDialog_Excel_XLSX_MACRO.FileName
+                        Else
+                            Return test_play
+                        End If
                     Else
                         Return test_play
                     End If
                 Else
-                    Return test_play
+                    ' The output workbook sits next to DWG1 with its extension swapped, for example
+                    ' plan.dwg gives plan.xlsm.
+                    path_excel_vba_choisie = System.IO.Path.ChangeExtension(Form_DRANERO_BrasaNix.DWG1.Filename, ".xlsm")
                 End If
-            Else
-                ' The output workbook sits next to DWG1 with its extension swapped, for example
-                ' plan.dwg gives plan.xlsm.
-                path_excel_vba_choisie = System.IO.Path.ChangeExtension(Form_DRANERO_BrasaNix.DWG1.Filename, ".xlsm")
-            End If
-            ' The workbook is checked again here. If it is missing the macro step is skipped, but
-            ' the DWG saves below still run.
-            If System.IO.File.Exists(Str_path_excel) Then
+                ' The workbook is checked again here. If it is missing the macro step is skipped, but
+                ' the DWG saves below still run.
+                If System.IO.File.Exists(Str_path_excel) Then
 
 
-                Using Class_Attributs As New Class_Attributs
-                    Call Class_Attributs.EXECUTER_MACRO_PLUGINS(True, CheckBox_utiliser_deuxieme_DWG.Checked, Str_path_excel, path_excel_vba_choisie, TextBox_Nom_Macro.Text, CheckBox_reimporter_DWG1.Checked, CheckBox_reimporter_DWG2.Checked, CheckBox_supprimer_VBA_Excel.Checked, CheckBox_ouvrir_VBA_Excel.Checked)
-                End Using
+                    Using Class_Attributs As New Class_Attributs
+                        Call Class_Attributs.EXECUTER_MACRO_PLUGINS(True, CheckBox_utiliser_deuxieme_DWG.Checked, Str_path_excel, path_excel_vba_choisie, TextBox_Nom_Macro.Text, CheckBox_reimporter_DWG1.Checked, CheckBox_reimporter_DWG2.Checked, CheckBox_supprimer_VBA_Excel.Checked, CheckBox_ouvrir_VBA_Excel.Checked)
+                    End Using
 
-            End If
-            If CheckBox_save_dwg1.Checked = True Then
-                If Form_DRANERO_BrasaNix.DWG1 IsNot Nothing Then
-                    Form_DRANERO_BrasaNix.Save_DWG(Form_DRANERO_BrasaNix.DWG1, CheckBox_message_save.Checked)
+                End If
+                If CheckBox_save_dwg1.Checked = True Then
+                    If Form_DRANERO_BrasaNix.DWG1 IsNot Nothing Then
+                        Form_DRANERO_BrasaNix.Save_DWG(Form_DRANERO_BrasaNix.DWG1, CheckBox_message_save.Checked)
+                    End If
+                End If
+                If CheckBox_save_dwg2.Checked = True Then
+                    If Form_DRANERO_BrasaNix.DWG2 IsNot Nothing Then
+                        Form_DRANERO_BrasaNix.Save_DWG(Form_DRANERO_BrasaNix.DWG2, CheckBox_message_save.Checked)
+                    End If
                 End If
             End If
-            If CheckBox_save_dwg2.Checked = True Then
-                If Form_DRANERO_BrasaNix.DWG2 IsNot Nothing Then
-                    Form_DRANERO_BrasaNix.Save_DWG(Form_DRANERO_BrasaNix.DWG2, CheckBox_message_save.Checked)
-                End If
-            End If
-        End If
+        End Using
         Return test_play
     End Function
     ''' <summary>
@@ -419,8 +420,9 @@ Public Class Dialog_VBA_ouvrir_dossier
         Str_path_excel = Form_DRANERO_BrasaNix.Str_Convertir_texte_en_variable(Str_path_excel)
 
 
-        ' Opens the resolved folder through the shell. The path is used as is, without checking
-        ' that it exists.
-        System.Diagnostics.Process.Start(Str_path_excel)
+        ' Opens the resolved folder through the shell, only when that folder exists.
+        If System.IO.Directory.Exists(Str_path_excel) Then
+            System.Diagnostics.Process.Start(Str_path_excel)
+        End If
     End Sub
 End Class
