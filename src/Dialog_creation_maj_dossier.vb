@@ -51,8 +51,8 @@ Public Class Dialog_creation_maj_dossier
         Dim error_settings As String
         error_settings = Str_Test_Erreur_plugin()
         If error_settings = "" Then
-            ' This is set before any work runs. On the hidden path, errors are swallowed by On
-            ' Error Resume Next, so True reflects only the settings test.
+            ' This is set before any work runs. On the hidden path, a step that raises an error
+            ' sets it back to False.
             Play = True
         Else
             Play = False
@@ -83,8 +83,17 @@ Public Class Dialog_creation_maj_dossier
             Using AUCAD_Attributs As New Class_Attributs
                 'Mise à jour du tableau
                 Information_load(Form_DRANERO_BrasaNix.DWG1)
+                If Err.Number <> 0 Then
+                    Play = False
+                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Err.Description, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
+                    Exit Function
+                End If
                 'Traitement Afficher de DRANERO
                 Reperer(Form_DRANERO_BrasaNix.DWG1)
+                If Err.Number <> 0 Then
+                    Play = False
+                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Err.Description, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
+                End If
             End Using
         End If
     End Function
@@ -954,14 +963,17 @@ Public Class Dialog_creation_maj_dossier
             ' A side database created without default objects and read with shared access. It is
             ' disposed once the import is done.
             Dim DWG As Object = New Teigha.DatabaseServices.Database(False, False)
-            DWG.ReadDwgFile(OpenFileDialog_DWG.FileName, FileOpenMode.OpenForReadAndAllShare, False, Nothing)
+            Try
+                DWG.ReadDwgFile(OpenFileDialog_DWG.FileName, FileOpenMode.OpenForReadAndAllShare, False, Nothing)
 
-            Dim Str_nom_bloc As String
-            Str_nom_bloc = InputBox("Nom du bloc à importer")
-            ' Column indexes 1, 0 and 2 are Column_Attribut, Column_Name and Column_Description in
-            ' designer order.
-            Importer_attribut_bloc_Datagriview_Liste_variable(DataGridView_Infos_Cartouches, DWG, Str_nom_bloc, 1, 0, 2)
-            DWG.Dispose()
+                Dim Str_nom_bloc As String
+                Str_nom_bloc = InputBox("Nom du bloc à importer")
+                ' Column indexes 1, 0 and 2 are Column_Attribut, Column_Name and Column_Description in
+                ' designer order.
+                Importer_attribut_bloc_Datagriview_Liste_variable(DataGridView_Infos_Cartouches, DWG, Str_nom_bloc, 1, 0, 2)
+            Finally
+                DWG.Dispose()
+            End Try
         End If
 
     End Sub
