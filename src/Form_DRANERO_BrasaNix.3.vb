@@ -47,6 +47,12 @@ Partial Public Class Form_DRANERO_BrasaNix
          RichTextBox_Info_Commande_1.ScrollToCaret()
 
       Else
+         If Type_Couleur = Type_Couleur_texte.Rouge Then bool_red = True
+
+         If Type_Couleur = Type_Couleur_texte.A_DEFINIR Then
+            If bool_red = True Then Type_Couleur = Type_Couleur_texte.Rouge Else Type_Couleur = Type_Couleur_texte.Vert
+         End If
+
          Dim Long_caractere_max As Integer
          Long_caractere_max = RichTextBox_Externe.Text.Length
          RichTextBox_Externe.AppendText(vbNewLine & Str_texte_a_ajouter)
@@ -271,6 +277,7 @@ Partial Public Class Form_DRANERO_BrasaNix
             Try
                My.Computer.FileSystem.CopyFile(FI.FullName, strPATH_TEMP & FI.Name, True)
             Catch
+               Continue For
             End Try
             Try
                My.Computer.FileSystem.DeleteFile(FI.FullName)
