@@ -373,7 +373,7 @@ Partial Public Class Form_DRANERO_BrasaNix
             Me.bool_use_path_dossier_fct = True
             '//////
             '// Récupérer le path en cours
-            OpenFileDialog_DRANERO.InitialDirectory = STR_InitialDIRECTION()
+            If STR_InitialDIRECTION() <> "" Then OpenFileDialog_DRANERO.InitialDirectory = STR_InitialDIRECTION()
 
             If OpenFileDialog_DRANERO.ShowDialog = Windows.Forms.DialogResult.OK Then
 
@@ -428,9 +428,9 @@ Partial Public Class Form_DRANERO_BrasaNix
             '// Récupérer le path en cours
             Dim ini As New Class_Fichier_Ini
             SaveFileDialog_DRANERO.InitialDirectory = ini.Path_Myplugin
-            ' As in the Open handler, the folder of DWG1 replaces Path_Myplugin, and it is empty
-            ' when no drawing is open.
-            SaveFileDialog_DRANERO.InitialDirectory = STR_InitialDIRECTION()
+            ' As in the Open handler, the folder of DWG1 replaces Path_Myplugin when a drawing is
+            ' open.
+            If STR_InitialDIRECTION() <> "" Then SaveFileDialog_DRANERO.InitialDirectory = STR_InitialDIRECTION()
             '//////
             '// Récupérer le path en cours
 
