@@ -94,6 +94,7 @@ Partial Public Class Form_DRANERO_BrasaNix
             Dim Fichier_ini As New Class_Fichier_Ini
             ' CreateFromDirectory does not overwrite: if a file already exists at the chosen path,
             ' it throws.
+            If File.Exists(SaveFileDialog_ZIP.FileName) Then File.Delete(SaveFileDialog_ZIP.FileName)
             ZipFile.CreateFromDirectory(Fichier_ini.Path_Myplugin, SaveFileDialog_ZIP.FileName)
             MsgBox("Export éffectué", vbInformation, "DRANERO-BrasaNix")
         End If
@@ -112,6 +113,7 @@ Partial Public Class Form_DRANERO_BrasaNix
         bool_modification_fichier_dranero_en_cours = True
     End Sub
     Private Sub DataGridView_traitement_a_effectuer_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView_traitement_a_effectuer.CellMouseClick
+        If DataGridView_traitement_a_effectuer.SelectedCells.Count = 0 Then Exit Sub
         Maj_texte_information_logiciel("Double Clics pour exécuter la fonction : " & DataGridView_traitement_a_effectuer.Item("Column_Plugin", DataGridView_traitement_a_effectuer.SelectedCells(0).RowIndex).Value & " " & DataGridView_traitement_a_effectuer.Item("Column_Plugin", DataGridView_traitement_a_effectuer.SelectedCells(0).RowIndex).Tag, Type_Couleur_texte.Noir)
     End Sub
 
@@ -126,9 +128,13 @@ Partial Public Class Form_DRANERO_BrasaNix
 
             Dim Fichier_ini As New Class_Fichier_Ini
             ' The file name is appended directly, so Path_Myplugin must end with a directory
-            ' separator. File.Copy without an overwrite flag throws if a function of the same name
-            ' already exists, and the list is then not refreshed.
-            File.Copy(OpenFileDialog_DRANERO.FileName, Fichier_ini.Path_Myplugin & OpenFileDialog_DRANERO.SafeFileName)
+            ' separator. A function of the same name that already exists is kept, and the user is
+            ' told why the copy failed.
+            Try
+                File.Copy(OpenFileDialog_DRANERO.FileName, Fichier_ini.Path_Myplugin & OpenFileDialog_DRANERO.SafeFileName)
+            Catch ex As IOException
+                MsgBox(ex.Message, vbCritical, "DRANERO-BrasaNix")
+            End Try
 
             Using Class_1 As New Class_Outils
 
@@ -270,27 +276,28 @@ Partial Public Class Form_DRANERO_BrasaNix
     End Sub
 
     Private Sub RestaurerLesFonctionsParDéfautToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RestaurerLesFonctionsParDéfautToolStripMenuItem.Click
-        ' With On Error Resume Next, a failing delete or copy does not stop the handler. The
-        ' following steps, including the list refresh, still run, possibly on a partly deleted
-        ' folder.
-        On Error Resume Next
-        If MsgBox("Confirmer la restauration des plugins pas défaut ( Ecrasement de vos plugins ) ?", vbOKCancel, "DRANERO-BrasaNix") = vbOK Then
+        ' A failing delete or copy stops the handler and is reported to the user.
+        Try
+            If MsgBox("Confirmer la restauration des plugins pas défaut ( Ecrasement de vos plugins ) ?", vbOKCancel, "DRANERO-BrasaNix") = vbOK Then
 
-            ' The folder is emptied before the model is copied. This way, user plugins that are
-            ' not in the model do not survive the restore.
-            Dim Fichier_ini As New Class_Fichier_Ini
-            'SUPRESSION
-            My.Computer.FileSystem.DeleteDirectory(Label_mon_dossier.Text, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
+                ' The folder is emptied before the model is copied. This way, user plugins that are
+                ' not in the model do not survive the restore.
+                Dim Fichier_ini As New Class_Fichier_Ini
+                'SUPRESSION
+                If Directory.Exists(Label_mon_dossier.Text) Then My.Computer.FileSystem.DeleteDirectory(Label_mon_dossier.Text, Microsoft.VisualBasic.FileIO.DeleteDirectoryOption.DeleteAllContents)
 
-            'RECOPIE
-            My.Computer.FileSystem.CopyDirectory(Fichier_ini.Path_Myplugin_MODEL_PLUGIN(), Label_mon_dossier.Text, True)
+                'RECOPIE
+                My.Computer.FileSystem.CopyDirectory(Fichier_ini.Path_Myplugin_MODEL_PLUGIN(), Label_mon_dossier.Text, True)
 
-            Using Class_1 As New Class_Outils
+                Using Class_1 As New Class_Outils
 
-                Class_1.Lister_les_Plugins_DEV(DataGridView_traitement_a_effectuer, TreeView_Path)
+                    Class_1.Lister_les_Plugins_DEV(DataGridView_traitement_a_effectuer, TreeView_Path)
 
-            End Using
-        End If
+                End Using
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message, vbCritical, "DRANERO-BrasaNix")
+        End Try
 
     End Sub
 
@@ -299,16 +306,19 @@ Partial Public Class Form_DRANERO_BrasaNix
     ''' user folder are left in place.
     ''' </summary>
     Private Sub RestaurerLesFonctionsParDéfautEnConservantVosFonctionsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RestaurerLesFonctionsParDéfautEnConservantVosFonctionsToolStripMenuItem.Click
-        ' Any failing step is skipped and execution continues with the next one.
-        On Error Resume Next
-        'demander confimartion
-        If MsgBox("Confirmer la restauration des plugins par défaut ( Conservations de vos plugins ) ?", vbOKCancel, "DRANERO-BrasaNix") = vbOK Then
+        ' A failing copy is reported to the user, and the list is still refreshed.
+        Try
+            'demander confimartion
+            If MsgBox("Confirmer la restauration des plugins par défaut ( Conservations de vos plugins ) ?", vbOKCancel, "DRANERO-BrasaNix") = vbOK Then
 
-            Dim Fichier_ini As New Class_Fichier_Ini
-            'RECOPIE
-            My.Computer.FileSystem.CopyDirectory(Fichier_ini.Path_Myplugin_MODEL_PLUGIN(), Label_mon_dossier.Text, True)
+                Dim Fichier_ini As New Class_Fichier_Ini
+                'RECOPIE
+                My.Computer.FileSystem.CopyDirectory(Fichier_ini.Path_Myplugin_MODEL_PLUGIN(), Label_mon_dossier.Text, True)
 
-        End If
+            End If
+        Catch ex As Exception
+            MsgBox(ex.Message, vbCritical, "DRANERO-BrasaNix")
+        End Try
         ' The list is refreshed after the If, so it is rebuilt even when the user cancels.
         Using Class_1 As New Class_Outils
 
