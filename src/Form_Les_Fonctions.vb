@@ -229,12 +229,14 @@ Public Class Form_Les_Fonctions
     End Sub
 
     ''' <summary>
-    ''' Closing is cancelled and the window is only hidden. Load therefore runs once, the tree is
-    ''' built a single time, and the lookups stay usable by other screens.
+    ''' A close by the user is cancelled and the window is only hidden. Load therefore runs once,
+    ''' the tree is built a single time, and the lookups stay usable by other screens.
     ''' </summary>
     Private Sub Form_Les_Fonctions_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        e.Cancel = True
-        Me.Hide()
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
         ' Tells the owning window that the palette is no longer displayed.
         Form_DRANERO_BrasaNix.Bool_affichage_My_Form_Les_Fonctions = False
     End Sub
