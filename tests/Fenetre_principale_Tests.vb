@@ -1,4 +1,4 @@
-' Tests of the main window's jobs (jobs.md J01-J27), run through its own handlers behind the licence check.
+' Tests of the main window's jobs, run through its own handlers behind the licence check.
 Imports System.Reflection
 Imports DR = System.Windows.Forms.DialogResult
 Imports Teigha.DatabaseServices

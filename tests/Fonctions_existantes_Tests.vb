@@ -8,7 +8,7 @@ Public Class Fonctions_existantes_Tests
     Implements IDisposable
 
     Private ReadOnly P As Form_DRANERO_BrasaNix = Harness.Principal()
-    Private ReadOnly Dossier As String = Path.Combine(Path.GetTempPath(), "LanraRel-i14-" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly Dossier As String = Path.Combine(Path.GetTempPath(), "LanraRel-" & Guid.NewGuid.ToString("N"))
     Private ReadOnly A_effacer As New List(Of String) ' what a test made in the plugin folder
     Private Avant_boite As Action(Of Form) ' run on each other box the dialog opens, before its answer
     Private ReadOnly Messages As New List(Of String) ' the messages (or titles) of those boxes
@@ -279,7 +279,7 @@ Public Class Fonctions_existantes_Tests
         Return Plugin
     End Function
 
-    ' ---- Dialog_Tableur (J28-J34) ----
+    ' ---- Dialog_Tableur ----
 
     ''' <summary>The sheet's "Importer" panel: blocks whose name holds Bloc, from model space.</summary>
     Private Shared Sub Importer(f As Dialog_Tableur, Bloc As String)
@@ -368,7 +368,7 @@ Public Class Fonctions_existantes_Tests
         Assert.Equal(Portes, Noms(db, db.BlockTableId).Intersect(Portes))
     End Sub
 
-    ' ---- Dialog_VBA_ouvrir_dossier (J35-J37) ----
+    ' ---- Dialog_VBA_ouvrir_dossier ----
 
     <Fact>
     Public Sub VBA_configure_enregistre_le_plugin_puis_exporte_vers_le_classeur_macro()
@@ -414,7 +414,7 @@ Public Class Fonctions_existantes_Tests
         Assert.Contains("ERREUR - Merci de sélectionner des attributs à exporter ( DWG 2 )", P.RichTextBox_Info_Commande_1.Text)
     End Sub
 
-    ' ---- Dialog_Etude_electrique_USER (J38-J44) ----
+    ' ---- Dialog_Etude_electrique_USER ----
 
     ''' <summary>The comparison the dialog saves: PORTE of both drawings, REPERE as unique mark, DESIGNATION compared.</summary>
     Private Shared ReadOnly Comparaison As String = String.Join(vbCrLf, "V0.1", "Portes", "2", "#DWG1#PORTE", "#DWG2#PORTE",
@@ -532,7 +532,7 @@ Public Class Fonctions_existantes_Tests
         End Sub, {"|Sans repère", "P2|Porte deux", "E1", "P3"}, "COOONNN")
     End Sub
 
-    ' ---- Dialog_Insertion_Bloc (J45-J48) ----
+    ' ---- Dialog_Insertion_Bloc ----
 
     <Fact>
     Public Sub Insertion_bloc_aux_ancres_cochees_groupe_et_enregistre()
@@ -583,7 +583,7 @@ Public Class Fonctions_existantes_Tests
         End Using
     End Sub
 
-    ' ---- Dialog_creation_maj_dossier (J49-J51) ----
+    ' ---- Dialog_creation_maj_dossier ----
 
     <Fact>
     Public Sub Dossier_cartouches_correspondance_folios_sommaire_presentations_et_PDF()
@@ -631,7 +631,7 @@ Public Class Fonctions_existantes_Tests
         Assert.True(File.Exists(Path.ChangeExtension(Fic, ".pdf")))
     End Sub
 
-    ' ---- Dialog_QR_CODE (J52) ----
+    ' ---- Dialog_QR_CODE ----
 
     <Fact>
     Public Sub QR_code_image_en_DWG_de_blocs_PIXEL()
@@ -658,7 +658,7 @@ Public Class Fonctions_existantes_Tests
         End Using
     End Sub
 
-    ' ---- Dialog_Nomenclature_USER (J53-J58), opened by Dialog_Nomenclature ----
+    ' ---- Dialog_Nomenclature_USER, opened by Dialog_Nomenclature ----
 
     ''' <summary>DWG1 := the drawing of Dessin, its model-space blocks in BD1 (as the import functions fill it), and row 0 :=
     ''' the Dialog_Nomenclature grouping BD1 by block name, with the given Excel and DWG templates.</summary>

@@ -9,7 +9,7 @@ Public Class Groupes_Zones_Tests
     Implements IDisposable
 
     Private ReadOnly P As Form_DRANERO_BrasaNix
-    Private ReadOnly Str_fichier As String = Path.Combine(Path.GetTempPath(), "LanraRel-i12-" & Guid.NewGuid.ToString("N") & ".dwg")
+    Private ReadOnly Str_fichier As String = Path.Combine(Path.GetTempPath(), "LanraRel-" & Guid.NewGuid.ToString("N") & ".dwg")
 
     ''' <summary>Every test starts with the drawing of Dessin() as DWG1 and its ETIQ then PRISE rows in BD1 (E1, E2, P1, P2, P3).</summary>
     Public Sub New()

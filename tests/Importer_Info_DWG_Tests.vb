@@ -8,7 +8,7 @@ Public Class Importer_Info_DWG_Tests
     Implements IDisposable
 
     Private ReadOnly P As Form_DRANERO_BrasaNix
-    Private ReadOnly Str_fichier As String = Path.Combine(Path.GetTempPath(), "LanraRel-i7-" & Guid.NewGuid.ToString("N") & ".dwg")
+    Private ReadOnly Str_fichier As String = Path.Combine(Path.GetTempPath(), "LanraRel-" & Guid.NewGuid.ToString("N") & ".dwg")
 
     ''' <summary>Every test starts on empty BD grids and on the drawing of Dessin() as DWG1.</summary>
     Public Sub New()
