@@ -289,7 +289,6 @@ suite:
 
                             If btr.IsFromExternalReference = False Then
 
-                                Dim AA As Integer = InStr(btr.Name, "|")
                                 ' Names with "|" come from external references, and names with "*"
                                 ' are anonymous or system blocks. Names containing "_Space" are
                                 ' also dropped, which excludes any user block with that text in
@@ -340,7 +339,6 @@ suite:
 
                             If btr.IsFromExternalReference = False Then
 
-                                Dim AA As Integer = InStr(btr.Name, "|")
                                 If btr.Name.Contains("|") = False Then
                                     If btr.Name.Contains("*") = False Then
 
@@ -378,15 +376,15 @@ suite:
                     For Each Lay As DBDictionaryEntry In Tables
 
                         Using db.TransactionManager
-                            Using Tablsesd As DBObject = trx.GetObject(Lay.Value, OpenMode.ForRead, False, True)
+                            Using Obj_layout As DBObject = trx.GetObject(Lay.Value, OpenMode.ForRead, False, True)
 
                                 'References the Layout's object
-                                Dim Layout_en_cours As Layout = CType(Tablsesd, Layout)
+                                Dim Layout_en_cours As Layout = CType(Obj_layout, Layout)
 
                                 ' Matching is a case-insensitive substring test, so any layout
                                 ' whose name contains "model", not only Model itself, is left out.
                                 If Lay.Key.ToUpper.Contains("MODEL") = False Then
-                                    Dim sale As Integer = MyCheckdlistbox.Items.Add(Lay.Key)
+                                    MyCheckdlistbox.Items.Add(Lay.Key)
                                 End If
                             End Using
                         End Using
@@ -486,10 +484,10 @@ suite:
         Using trx As Transaction = db.TransactionManager.StartTransaction()
 
 
-            Dim layoutManagerCurrentLayoutManagerCurrent As LayoutManager = LayoutManager.Current
+            Dim layoutManagerCurrent As LayoutManager = LayoutManager.Current
             ' The new layout is created before the deletions, so a paper layout still exists once
             ' all the others are gone.
-            layoutManagerCurrentLayoutManagerCurrent.CreateLayout("DRANERO BRASANIX")
+            layoutManagerCurrent.CreateLayout("DRANERO BRASANIX")
             Using Tables As DBDictionary = CType(db.LayoutDictionaryId.GetObject(OpenMode.ForRead), DBDictionary)
                 Dim entrees As New List(Of DBDictionaryEntry)
                 For Each entree As DBDictionaryEntry In Tables
@@ -502,7 +500,7 @@ suite:
                     If Not (Lay.Key.ToUpper) = "MODEL" Then
                         If Not (Lay.Key.ToUpper) = "DRANERO BRASANIX" Then
                             Try
-                                layoutManagerCurrentLayoutManagerCurrent.DeleteLayout(Lay.Key)
+                                layoutManagerCurrent.DeleteLayout(Lay.Key)
                             Catch
                             End Try
                         End If

@@ -304,17 +304,17 @@ Public Class Class_PDF : Implements IDisposable
                                             ' as the note below assumes.
                                             If Not My_dialog_Noeud_creer_pdf_presentations.CheckBox_fusionner.Checked Then
                                                 If str_Nom_presentation_a_imprimer = item.Key.ToString Then
-                                                    Dim pppsi As PlotSettings
-                                                    pppsi = DirectCast(t.GetObject(item.Value, OpenMode.ForRead), PlotSettings)
-                                                    Pdf_width = pppsi.PlotPaperSize.X
-                                                    Pdf_height = pppsi.PlotPaperSize.Y
+                                                    Dim plotSet_page As PlotSettings
+                                                    plotSet_page = DirectCast(t.GetObject(item.Value, OpenMode.ForRead), PlotSettings)
+                                                    Pdf_width = plotSet_page.PlotPaperSize.X
+                                                    Pdf_height = plotSet_page.PlotPaperSize.Y
                                                 End If
                                             Else
 
-                                                Dim pppsi As PlotSettings
-                                                pppsi = DirectCast(t.GetObject(item.Value, OpenMode.ForRead), PlotSettings)
-                                                Pdf_width = pppsi.PlotPaperSize.X
-                                                Pdf_height = pppsi.PlotPaperSize.Y
+                                                Dim plotSet_page As PlotSettings
+                                                plotSet_page = DirectCast(t.GetObject(item.Value, OpenMode.ForRead), PlotSettings)
+                                                Pdf_width = plotSet_page.PlotPaperSize.X
+                                                Pdf_height = plotSet_page.PlotPaperSize.Y
 
                                             End If
 
@@ -451,10 +451,10 @@ Erreur_export_folios:
                                                                  styleSheets(index))
                                         Else
                                             If str_Nom_presentation_a_imprimer = item.Key.ToString Then
-                                                Dim pppsi As PlotSettings
-                                                pppsi = DirectCast(t.GetObject(item.Value, OpenMode.ForRead), PlotSettings)
-                                                Pdf_width = pppsi.PlotPaperSize.X
-                                                Pdf_height = pppsi.PlotPaperSize.Y
+                                                Dim plotSet_page As PlotSettings
+                                                plotSet_page = DirectCast(t.GetObject(item.Value, OpenMode.ForRead), PlotSettings)
+                                                Pdf_width = plotSet_page.PlotPaperSize.X
+                                                Pdf_height = plotSet_page.PlotPaperSize.Y
                                             End If
                                         End If
 

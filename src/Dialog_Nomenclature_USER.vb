@@ -605,7 +605,7 @@ Public Class Dialog_Nomenclature_USER
         Dim lm As LayoutHelperDevice = Nothing
 
         Using TEIGHA = New Class_DRANERO_Teigha
-            ' On success, the opened drawing is kept in DWG_TEMP and lm_TEMP for fdfdfd.
+            ' On success, the opened drawing is kept in DWG_TEMP and lm_TEMP for Inserer_DWG1_dans_fichier_verification.
             bool_reponse = bool_reponse = TEIGHA.Open_DWG(DWG_TEMP, Str_adresse_dossier_temp, lm_TEMP, False)
         End Using
         Return bool_reponse
@@ -647,13 +647,13 @@ Public Class Dialog_Nomenclature_USER
                                             End Using
                                         End If
 
-                                        Dim boooo = False
-                                        If Str_nom_bloc_dynamique = "DRANERO-NOMENCLATURE-ARTICLE" Then boooo = True
-                                        If Str_nom_bloc_dynamique = "DRANERO-NOMENCLATURE-CABLE" Then boooo = True
-                                        If Str_nom_bloc_dynamique = "DRANERO-NOMENCLATURE-CDC" Then boooo = True
-                                        If Str_nom_bloc_dynamique = "DRANERO_CARNET_CABLES" Then boooo = True
+                                        Dim Bool_bloc_nomenclature = False
+                                        If Str_nom_bloc_dynamique = "DRANERO-NOMENCLATURE-ARTICLE" Then Bool_bloc_nomenclature = True
+                                        If Str_nom_bloc_dynamique = "DRANERO-NOMENCLATURE-CABLE" Then Bool_bloc_nomenclature = True
+                                        If Str_nom_bloc_dynamique = "DRANERO-NOMENCLATURE-CDC" Then Bool_bloc_nomenclature = True
+                                        If Str_nom_bloc_dynamique = "DRANERO_CARNET_CABLES" Then Bool_bloc_nomenclature = True
 
-                                        If boooo = True Then
+                                        If Bool_bloc_nomenclature = True Then
 
                                             Using Bloc2 As BlockReference = oId.GetObject(OpenMode.ForWrite, False, True)
 
@@ -680,7 +680,7 @@ Public Class Dialog_Nomenclature_USER
             trans.Commit()
         End Using
     End Sub
-    Public Function fdfdfd()
+    Public Function Inserer_DWG1_dans_fichier_verification()
         If Ouvrir_fichier_dwg_verification() = True Then
             If DWG_TEMP <> Nothing Then
                 efface_all_valeur(DWG_TEMP)
