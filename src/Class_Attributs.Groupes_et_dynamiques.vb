@@ -62,7 +62,7 @@ Partial Public Class Class_Attributs
     ''' IsDynamicBlock is not checked here. An error from the conversion is swallowed by the Try
     ''' around each entity, and the scan continues.
     ''' </summary>
-    Public Sub Recréeerè_des_blocs_unitaires(db As Database, ByRef DataGridView_Blocs As DataGridView)
+    Public Sub Recréer_des_blocs_unitaires(db As Database, ByRef DataGridView_Blocs As DataGridView)
         Using Tr_03 As Transaction = db.TransactionManager.StartTransaction
             Using BlocTable1 As BlockTable = db.BlockTableId.GetObject(OpenMode.ForRead)
                 Using btr As BlockTableRecord = Tr_03.GetObject(BlocTable1(BlockTableRecord.ModelSpace), OpenMode.ForRead)

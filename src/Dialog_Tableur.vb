@@ -976,7 +976,7 @@ Public Class Dialog_Tableur
     Private Sub RecréerDesBlocsUnitiairesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecréerDesBlocsUnitiairesToolStripMenuItem.Click
 
         Dim Class_Attributs As New Class_Attributs
-        Class_Attributs.Recréeerè_des_blocs_unitaires(My.Forms.Form_DRANERO_BrasaNix.DWG1, DataGridView_BD1)
+        Class_Attributs.Recréer_des_blocs_unitaires(My.Forms.Form_DRANERO_BrasaNix.DWG1, DataGridView_BD1)
 
     End Sub
 End Class
