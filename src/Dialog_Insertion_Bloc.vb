@@ -63,7 +63,7 @@ Public Class Dialog_Insertion_Bloc
     Public Sub Maj_texte_information_logiciel(ByVal Str_texte_a_ajouter As String, ByVal Type_Couleur As Type_Couleur_texte)
         ' bool_red is never reset here, so once a red message is logged, every later A_DEFINIR
         ' message turns red.
-        If Type_Couleur = 0 Then bool_red = True
+        If Type_Couleur = Type_Couleur_texte.Rouge Then bool_red = True
 
         If Type_Couleur = Type_Couleur_texte.A_DEFINIR Then
             If bool_red = True Then
