@@ -50,10 +50,7 @@ Partial Public Class Class_Attributs
                     ' This runs only after both Using blocks have ended. The file opens in
                     ' whatever program the shell associates with its extension.
                     Process.Start(Form_DRANERO_BrasaNix.SaveFileDialog_Excel_XLSX.FileName)
-                Catch ex As Teigha.Runtime.Exception
-                    MsgBox("Erreur lors de la création du fichier " & vbCrLf & ex.Message, vbInformation, "DRANERO-BrasaNix")
-                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Erreur lors de la création du fichier " & vbCrLf & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
-                Catch ex As System.IO.IOException
+                Catch ex As System.Exception When TypeOf ex Is Teigha.Runtime.Exception OrElse TypeOf ex Is System.IO.IOException
                     MsgBox("Erreur lors de la création du fichier " & vbCrLf & ex.Message, vbInformation, "DRANERO-BrasaNix")
                     Form_DRANERO_BrasaNix.Maj_texte_information_logiciel("Erreur lors de la création du fichier " & vbCrLf & ex.Message, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
                 End Try
