@@ -124,7 +124,6 @@ Partial Public Class Dialog_Etude_electrique_USER
                     Dim Int_nombre_ligne_correspondance As Integer
                     'on met_a_jourle tableau de correspondance
                     Int_nombre_ligne_correspondance = CInt(data(2).Replace(vbLf, ""))
-                    DataGridView_correspondance.Rows.Clear()
                     DataGridView_correspondance.Rows.Add(Int_nombre_ligne_correspondance)
                 End If
 
