@@ -16,12 +16,13 @@ Partial Public Class Form_DRANERO_BrasaNix
       ' nothing logged in that mode can be read later.
       If NePasAfficherLToolStripMenuItem.Checked = False Then 'gestion de l'erreur Short of memory due to doing too much painting....
 
-      If IsNothing(RichTextBox_Externe) = True Then
-         If Type_Couleur = Type_Couleur_texte.Rouge Then bool_red = True
+      If Type_Couleur = Type_Couleur_texte.Rouge Then bool_red = True
 
-         If Type_Couleur = Type_Couleur_texte.A_DEFINIR Then
-            If bool_red = True Then Type_Couleur = Type_Couleur_texte.Rouge Else Type_Couleur = Type_Couleur_texte.Vert
-         End If
+      If Type_Couleur = Type_Couleur_texte.A_DEFINIR Then
+         If bool_red = True Then Type_Couleur = Type_Couleur_texte.Rouge Else Type_Couleur = Type_Couleur_texte.Vert
+      End If
+
+      If IsNothing(RichTextBox_Externe) = True Then
 
 
          ' The length before the append is where the new line starts; everything appended after it
@@ -47,12 +48,6 @@ Partial Public Class Form_DRANERO_BrasaNix
          RichTextBox_Info_Commande_1.ScrollToCaret()
 
       Else
-         If Type_Couleur = Type_Couleur_texte.Rouge Then bool_red = True
-
-         If Type_Couleur = Type_Couleur_texte.A_DEFINIR Then
-            If bool_red = True Then Type_Couleur = Type_Couleur_texte.Rouge Else Type_Couleur = Type_Couleur_texte.Vert
-         End If
-
          Dim Long_caractere_max As Integer
          Long_caractere_max = RichTextBox_Externe.Text.Length
          RichTextBox_Externe.AppendText(vbNewLine & Str_texte_a_ajouter)
