@@ -83,13 +83,8 @@ Public Class Dialog_creation_maj_dossier
             Using AUCAD_Attributs As New Class_Attributs
                 'Mise à jour du tableau
                 Information_load(Form_DRANERO_BrasaNix.DWG1)
-                If Err.Number <> 0 Then
-                    Play = False
-                    Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Err.Description, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
-                    Exit Function
-                End If
                 'Traitement Afficher de DRANERO
-                Reperer(Form_DRANERO_BrasaNix.DWG1)
+                If Err.Number = 0 Then Reperer(Form_DRANERO_BrasaNix.DWG1)
                 If Err.Number <> 0 Then
                     Play = False
                     Form_DRANERO_BrasaNix.Maj_texte_information_logiciel(Err.Description, Form_DRANERO_BrasaNix.Type_Couleur_texte.Rouge)
