@@ -789,7 +789,7 @@ Public Class Class_DRANERO_Nomenclature
 
                         Dim objid As ObjectId = blockTbl_inserted(Str_nom_bloc)
 
-                        Using db_inserted As Database = blockTbl_inserted.Database
+                        Dim db_inserted As Database = blockTbl_inserted.Database
 
                             Using curSpace As BlockTableRecord = Trans_linker.GetObject(blockTbl(BlockTableRecord.ModelSpace), OpenMode.ForWrite, False, True)
 
@@ -817,7 +817,6 @@ Public Class Class_DRANERO_Nomenclature
 
                                 End Using
                             End Using
-                        End Using
                     End Using
                 End Using
 
@@ -1024,7 +1023,7 @@ Public Class Class_DRANERO_Nomenclature
 
                         Dim objid As ObjectId = blockTbl_inserted(Str_nom_bloc)
 
-                        Using db_inserted As Database = blockTbl_inserted.Database
+                        Dim db_inserted As Database = blockTbl_inserted.Database
 
                             Using curSpace As BlockTableRecord = Trans_linker.GetObject(blockTbl(BlockTableRecord.ModelSpace), OpenMode.ForWrite, False, True)
 
@@ -1070,7 +1069,6 @@ Public Class Class_DRANERO_Nomenclature
                                     End Using
                                 End Using
                             End Using
-                        End Using
                     End Using
                 End Using
 

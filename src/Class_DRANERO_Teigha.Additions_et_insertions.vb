@@ -208,7 +208,7 @@ Partial Public Class Class_DRANERO_Teigha
                         ' insertion silently, since Commit is never reached.
                         Dim btid As ObjectId = bt2.Item(Str_nom_bloc)
 
-                        Using db2 As Database = bt2.Database
+                        Dim db2 As Database = bt2.Database
                             ' Connection au block
                             Using ms As BlockTableRecord _
                                     = lock.GetObject(bt(BlockTableRecord.ModelSpace),
@@ -282,7 +282,6 @@ Partial Public Class Class_DRANERO_Teigha
                                     End If
                                 End Using
                             End Using
-                        End Using
                     End Using
                 End Using
                 ' Commit is reached only if nothing above threw.

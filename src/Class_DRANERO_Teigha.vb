@@ -97,7 +97,7 @@ Partial Public Class Class_DRANERO_Teigha
                         ' then drops the insertion and the transaction ends uncommitted, so
                         ' nothing is added.
                         AttachedBlock1 = bt1(Str_nom_bloc)
-                        Using db2 As Database = bt1.Database
+                        Dim db2 As Database = bt1.Database
                             'Create a block reference to the attached block
                             Using btr As BlockTableRecord = DirectCast(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForWrite, False, True), BlockTableRecord)
                                 Using bref As New BlockReference(ptIns, AttachedBlock1)
@@ -126,7 +126,6 @@ Partial Public Class Class_DRANERO_Teigha
                                     End Using
                                 End Using
                             End Using
-                        End Using
                     End Using
                 End Using
                 tr.Commit()

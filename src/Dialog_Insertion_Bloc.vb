@@ -525,7 +525,7 @@ Public Class Dialog_Insertion_Bloc
                 Using TableBlock As BlockTable = DB.BlockTableId.GetObject(OpenMode.ForRead)
                     Using bt As BlockTable = DB.BlockTableId.GetObject(OpenMode.ForRead)
                         Dim ObjectId_bt As ObjectId = bt(Str_nom_bloc)
-                        Using Database As Database = bt.Database
+                        Dim Database As Database = bt.Database
                             Using btr As BlockTableRecord = tr.GetObject(TableBlock(BlockTableRecord.ModelSpace), OpenMode.ForWrite, False, True)
                                 Using blkRef = New BlockReference(ptIns, ObjectId_bt)
                                     Dim ObjectId_bloc As ObjectId = btr.AppendEntity(blkRef)
@@ -566,7 +566,6 @@ Public Class Dialog_Insertion_Bloc
 
                                 End Using
                             End Using
-                        End Using
                     End Using
                 End Using
                 tr.Commit()
