@@ -105,7 +105,11 @@ Partial Public Class Dialog_Etude_electrique_USER
                             Else
                                 ' Later parts are appended with "-" in correspondence row order.
                                 ' For example, parts "A" and "12" give "A-12".
-                                My_Datagridview(Str_colonne_unique, i).Value = My_Datagridview(Str_colonne_unique, i).Value & "-" & (My_Datagridview(DataGridView_correspondance(Int_colonne, j).Value, i)).Value
+                                Try
+                                    My_Datagridview(Str_colonne_unique, i).Value = My_Datagridview(Str_colonne_unique, i).Value & "-" & (My_Datagridview(DataGridView_correspondance(Int_colonne, j).Value, i)).Value
+                                Catch ex As Exception
+                                    DataGridView_correspondance("Column_Unique", j).Value = False
+                                End Try
                             End If
                         End If
                     End If

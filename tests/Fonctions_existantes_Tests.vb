@@ -477,6 +477,16 @@ Public Class Fonctions_existantes_Tests
     End Sub
 
     <Fact>
+    Public Sub Comparaison_decoche_une_partie_du_repere_absente_du_tableau()
+        P.DWG1 = Ouvrir(Dessin("comp1"))
+        Using f As New Dialog_Etude_electrique_USER
+            f.Load_save(String.Join(vbCrLf, "V0.1", "Portes", "2", "#DWG1#PORTE", "#DATA-1#True", "#DATA-1#True", "#DATA-2#REPERE", "#DATA-2#ABSENT", "#DATA-3#REPERE", "#DATA-3#ABSENT"))
+            Voir(f.DataGridView_DWG1, "DRANERO-REPERE_UNIQUE-DWG1:P1,P2")
+            Assert.Equal(False, f.DataGridView_correspondance.Item(0, 1).Value)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Comparaison_verifie_corrige_dans_les_deux_sens_et_enregistre()
         Dim Fic2 = Comparer(
         Sub(f)
