@@ -10,14 +10,19 @@ Partial Public Class Form_DRANERO_BrasaNix
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Closing is cancelled when Save_DWG for DWG1 or Save_Plugin returns False. The form therefore
-    ''' stays open until both report success.
+    ''' Closing is cancelled when Save_DWG for DWG1 or DWG2 or Save_Plugin returns False. The form
+    ''' therefore stays open until all report success.
     ''' </summary>
     Private Sub Form_DRANERO_BrasaNix_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
-        ' Save_DWG is only asked when a drawing is loaded in DWG1.
+        ' Save_DWG is only asked for a drawing loaded in DWG1 or DWG2.
         If Not Me.DWG1 = Nothing Then
             If Me.Save_DWG(Me.DWG1, True) = False Then
+                e.Cancel = True
+            End If
+        End If
+        If Not Me.DWG2 = Nothing Then
+            If Me.Save_DWG(Me.DWG2, True) = False Then
                 e.Cancel = True
             End If
         End If

@@ -416,13 +416,18 @@ Public Class Fenetre_principale_Tests
         End Using
         Rep(DR.Yes) : Clic("Button_save_dwg_1_Click")
         Assert.Equal("0,C1,N1", Calques(Lire(d1)))
-        Dim Fermer = Function(r As DR)
+        Dim Fermer = Function(r() As DR)
                          Dim e As New FormClosingEventArgs(CloseReason.UserClosing, False)
                          Rep(r) : Appel("Form_DRANERO_BrasaNix_FormClosing", Nothing, e)
                          Return e.Cancel
                      End Function
-        Assert.True(Fermer(DR.Cancel))
-        Assert.False(Fermer(DR.No))
+        Assert.True(Fermer({DR.Cancel}))
+        Using t As New Class_DRANERO_Teigha
+            t.Creer_layer(F.DWG2, "N2", 1)
+        End Using
+        Assert.True(Fermer({DR.No, DR.Cancel}))
+        Assert.False(Fermer({DR.No, DR.Yes}))
+        Assert.Equal("0,C1,N2", Calques(Lire(d2)))
         Rep(DR.Cancel) : Clic("Button_fermer_dwg_1_Click")
         Assert.NotNull(F.DWG1)
         Rep(DR.No) : Clic("Button_fermer_dwg_1_Click")
