@@ -441,12 +441,6 @@ Partial Public Class Class_DRANERO_Teigha
             End Try
         End If
 
-        If svcs IsNot Nothing Then
-            Try
-                svcs.Dispose()
-            Catch
-            End Try
-        End If
         If Lm1 IsNot Nothing Then
             Try
                 Lm1.Dispose()
@@ -456,6 +450,12 @@ Partial Public Class Class_DRANERO_Teigha
         If Lm2 IsNot Nothing Then
             Try
                 Lm2.Dispose()
+            Catch
+            End Try
+        End If
+        If svcs IsNot Nothing Then
+            Try
+                svcs.Dispose()
             Catch
             End Try
         End If
