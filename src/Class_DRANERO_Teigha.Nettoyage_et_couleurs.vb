@@ -205,9 +205,12 @@ Partial Public Class Class_DRANERO_Teigha
                 For Each OID As ObjectId In bt
 
                     Using btr As TextStyleTableRecord = tr.GetObject(OID, OpenMode.ForWrite)
-                        ' Every style now points to the same font file, including styles that used
-                        ' shape fonts. Style names and the references from texts stay unchanged.
-                        btr.FileName = "arial.ttf"
+                        ' Every text style now points to the same font file, including styles that
+                        ' used shape fonts. Shape-file records, which draw linetype symbols, keep
+                        ' theirs. Style names and the references from texts stay unchanged.
+                        If Not btr.IsShapeFile Then
+                            btr.FileName = "arial.ttf"
+                        End If
                     End Using ' Record
 
                 Next

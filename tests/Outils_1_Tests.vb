@@ -107,12 +107,14 @@ Public Class Outils_1_Tests
         P.DWG1 = Dessin("")
         Using tr = P.DWG1.TransactionManager.StartTransaction()
             CType(tr.GetObject(P.DWG1.TextStyleTableId, OpenMode.ForWrite), TextStyleTable).Add(New TextStyleTableRecord With {.Name = "ISO", .FileName = "isocp.shx"})
+            CType(tr.GetObject(P.DWG1.TextStyleTableId, OpenMode.ForWrite), TextStyleTable).Add(New TextStyleTableRecord With {.FileName = "ltypeshp.shx", .IsShapeFile = True})
             tr.Commit()
         End Using
         Assert.True(Executer_ligne(New Dialog_Nœud_MAJ_Styles_textes, Save("DWG 1")))
         Using tr = P.DWG1.TransactionManager.StartTransaction()
             For Each Id As ObjectId In CType(tr.GetObject(P.DWG1.TextStyleTableId, OpenMode.ForRead), TextStyleTable)
-                Assert.Equal("arial.ttf", CType(tr.GetObject(Id, OpenMode.ForRead), TextStyleTableRecord).FileName)
+                Dim Style As TextStyleTableRecord = tr.GetObject(Id, OpenMode.ForRead)
+                Assert.Equal(If(Style.IsShapeFile, "ltypeshp.shx", "arial.ttf"), Style.FileName)
             Next
         End Using
     End Sub

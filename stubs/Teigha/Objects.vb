@@ -228,6 +228,8 @@ Namespace Teigha.DatabaseServices
     Public Class TextStyleTableRecord
         Inherits SymbolTableRecord
         Public Property FileName As String = "txt"
+        ''' True for a record holding a shape file (the symbols of complex linetypes), not a text style.
+        Public Property IsShapeFile As Boolean
     End Class
 
     Public Class DimStyleTableRecord
