@@ -299,9 +299,9 @@ Public Class Class_PDF : Implements IDisposable
                                         Else
 
                                             ' In single-layout mode only the named layout sets the
-                                            ' page size. In merged mode every layout overwrites it
-                                            ' in turn, so the last one iterated sizes every page,
-                                            ' as the note below assumes.
+                                            ' page size. In merged mode every exported layout
+                                            ' overwrites it in turn, so the last one iterated sizes
+                                            ' every page, as the note below assumes.
                                             If Not My_dialog_Noeud_creer_pdf_presentations.CheckBox_fusionner.Checked Then
                                                 If str_Nom_presentation_a_imprimer = item.Key.ToString Then
                                                     Dim plotSet_page As PlotSettings
@@ -309,7 +309,7 @@ Public Class Class_PDF : Implements IDisposable
                                                     Pdf_width = plotSet_page.PlotPaperSize.X
                                                     Pdf_height = plotSet_page.PlotPaperSize.Y
                                                 End If
-                                            Else
+                                            ElseIf sc.Contains(item.Key.ToString) Then
 
                                                 Dim plotSet_page As PlotSettings
                                                 plotSet_page = DirectCast(t.GetObject(item.Value, OpenMode.ForRead), PlotSettings)

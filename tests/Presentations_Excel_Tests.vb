@@ -117,12 +117,20 @@ Public Class Presentations_Excel_Tests
     Public Sub PDF_des_presentations_de_la_colonne_fusionnees_ou_une_par_fichier()
         Dim Rep = Vider()
         Try
-            Ouvrir_DWG1(Rep, {"A", "B", "C"})
+            Ouvrir_DWG1(Rep, {"A", "C", "B"})
+            ' B, the last layout, is not exported and is on A3.
+            Using tr = Principal().DWG1.TransactionManager.StartTransaction
+                For Each Entree As DBDictionaryEntry In CType(tr.GetObject(Principal().DWG1.LayoutDictionaryId, OpenMode.ForRead), DBDictionary)
+                    If Entree.Key = "B" Then GetType(PlotSettings).GetField("PaperSize", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(tr.GetObject(Entree.Value, OpenMode.ForWrite), New Point2d(420, 297))
+                Next
+                tr.Commit()
+            End Using
             Remplir_BD1("DRANERO-NOM_PRESENTATION", "A", "C")
             Erreur(New Dialog_Nœud_Creer_PDF_presentation, "V0.1" & vbCrLf & "DWG 1" & vbCrLf & "ABSENTE" & vbCrLf & "True" & vbCrLf & "False", "Colonne introuvable")
 
             Assert.True(Executer_ligne("Dialog_Nœud_Creer_PDF_presentation", "DWG 1", "DRANERO-NOM_PRESENTATION", "True", "False"))
             Assert.Equal(2, Pages_PDF(Path.Combine(Rep, "plan.pdf")))
+            Assert.Equal(2, Regex.Matches(File.ReadAllText(Path.Combine(Rep, "plan.pdf")), "/MediaBox \[0 0 841.89 595.28\]").Count)
             Assert.True(Executer_ligne("Dialog_Nœud_Creer_PDF_presentation", "DWG 1", "DRANERO-NOM_PRESENTATION", "False", "False"))
             Assert.Equal(1, Pages_PDF(Path.Combine(Rep, "C.pdf")))
             Assert.False(File.Exists(Path.Combine(Rep, "B.pdf")))
