@@ -211,7 +211,7 @@ Public Class Class_Outils
                 Dim LIGNE_MyDatagridview As Integer = liste_copier(1, i) + int_delta_row
                 Dim Valeur_from_liste As String = liste_copier(0, i)
                 'vérification de toutes erreur
-                If LIGNE_MyDatagridview < MyDatagridview.RowCount And LIGNE_MyDatagridview >= 0 Then
+                If LIGNE_MyDatagridview < MyDatagridview.RowCount And LIGNE_MyDatagridview >= 0 And LIGNE_COPIER < MyDatagridview.ColumnCount And LIGNE_COPIER >= 0 Then
                     Dim mytype As Type
                     mytype = MyDatagridview.Columns(LIGNE_COPIER).CellType
                     ' Text cells take any pasted text; grey or read-only cells keep their
@@ -269,7 +269,7 @@ Public Class Class_Outils
                 Dim LIGNE_MyDatagridview As Integer = liste_copier(1, i) + int_delta_row
                 Dim Valeur_from_liste As String = liste_copier(0, i)
                 'vérification de toutes erreur
-                If LIGNE_MyDatagridview < MyDatagridview.RowCount And LIGNE_MyDatagridview >= 0 Then
+                If LIGNE_MyDatagridview < MyDatagridview.RowCount And LIGNE_MyDatagridview >= 0 And LIGNE_COPIER < MyDatagridview.ColumnCount And LIGNE_COPIER >= 0 Then
                     Dim mytype As Type
                     mytype = MyDatagridview.Columns(LIGNE_COPIER).CellType
                     If mytype.Name = "DataGridViewTextBoxCell" Then
@@ -303,8 +303,7 @@ Public Class Class_Outils
     End Sub
 
     ''' <summary>
-    ''' Records every cell of the bounding rectangle of the selection, while the array is sized
-    ''' by the selected-cell count; the selection must therefore be a full rectangle.
+    ''' Records the selected cells row by row, left to right; entry 0 is the first of them.
     ''' </summary>
     Public Sub Copier_Datagridview(ByRef MyDatagridview As DataGridView, ByRef nbre_de_copie As Integer,
                                    ByRef liste_copier As Object)
@@ -344,12 +343,14 @@ Public Class Class_Outils
         'Dans cette partie on va enregistrer les elements dans une liste "Duplicate" ou cela va faire office de copier
         For I = Int_row_top To int_row_bottom
             For u = Int_column_leftest To Int_column_rightest
-                'Value/Rowindex/Columnindex (Ordre)
-                Str_1(0, compteur_loop) = MyDatagridview(u, I).Value
-                Str_1(1, compteur_loop) = I
-                Str_1(2, compteur_loop) = u
-                'Incrementation du compteur 
-                compteur_loop = compteur_loop + 1
+                If MyDatagridview(u, I).Selected Then
+                    'Value/Rowindex/Columnindex (Ordre)
+                    Str_1(0, compteur_loop) = MyDatagridview(u, I).Value
+                    Str_1(1, compteur_loop) = I
+                    Str_1(2, compteur_loop) = u
+                    'Incrementation du compteur 
+                    compteur_loop = compteur_loop + 1
+                End If
             Next
         Next
         ' Layout per entry i: (0, i) value as text, (1, i) row, (2, i) column.
@@ -404,7 +405,7 @@ Public Class Class_Outils
             For I = 0 To My_DataGridView.RowCount - 1
                 Dim VAR_Valeur_X As String = My_DataGridView(Str_colonne_First_tri, I).Value
                 Dim VAR_Valeur_Y As String = My_DataGridView(Str_colonne_Second_tri, I).Value
-                Dt.Rows.Add(VAR_Valeur_X, VAR_Valeur_Y)
+                Dt.Rows.Add(If(VAR_Valeur_X = "", Nothing, VAR_Valeur_X), If(VAR_Valeur_Y = "", Nothing, VAR_Valeur_Y))
             Next
             'And now we sort the table
             Dt.DefaultView.Sort = "X, Y"
@@ -424,11 +425,11 @@ Public Class Class_Outils
             Form_Trier_2_colonnes.DataGridView_Sort.DataSource = Dt
             Dim int_numéro_ligne As Integer = 0
             For i = 0 To Form_Trier_2_colonnes.DataGridView_Sort.RowCount - 1
-                Dim VAR_Valeur_X As String = Form_Trier_2_colonnes.DataGridView_Sort("X", i).Value
-                Dim VAR_Valeur_Y As String = Form_Trier_2_colonnes.DataGridView_Sort("Y", i).Value
+                Dim VAR_Valeur_X As String = "" & Form_Trier_2_colonnes.DataGridView_Sort("X", i).Value
+                Dim VAR_Valeur_Y As String = "" & Form_Trier_2_colonnes.DataGridView_Sort("Y", i).Value
                 For u = 0 To My_DataGridView.RowCount - 1
-                    If My_DataGridView(Str_colonne_First_tri, u).Value.ToString = VAR_Valeur_X Then
-                        If My_DataGridView(Str_colonne_Second_tri, u).Value.ToString = VAR_Valeur_Y Then
+                    If CStr(My_DataGridView(Str_colonne_First_tri, u).Value) = VAR_Valeur_X Then
+                        If CStr(My_DataGridView(Str_colonne_Second_tri, u).Value) = VAR_Valeur_Y Then
                             'this means my value is right
                             Dim ValeurDRANERO_Sort As String = My_DataGridView("DRANERO-Sort", u).Value
                             ' Each sorted pair claims the first unranked row with the same
@@ -947,7 +948,7 @@ Public Class Class_Outils
             If Not Ltxt(i) Is Nothing Then
                 Dim Int_ROW As Integer = Ltxt(i)
                 For u = 0 To MyDatagridview.ColumnCount - 1
-                    If Not MyDatagridview(u, Int_ROW).Style.BackColor = Color.Gray Then
+                    If Not MyDatagridview((MyDatagridview.ColumnCount - 1) - u, Int_ROW).Style.BackColor = Color.Gray Then
                         ' The HANDLE_DEPART column is never cleared.
                         If Not MyDatagridview.Columns((MyDatagridview.ColumnCount - 1) - u).Name = "HANDLE_DEPART" Then
                             MyDatagridview((MyDatagridview.ColumnCount - 1) - u, Int_ROW).Value = ""

@@ -519,6 +519,18 @@ Public Class Fenetre_principale_Tests
         Assert.Equal("3,2,3,1,3", Menu("PropagerValeurAuxMemesBlocs", "REPERE", {2}))
         Rep(DR.OK)
         Assert.Equal("1,2,3,1,5", Menu("PropagerValeurAuxMemesBlocs", "REPERE", {1, 2}))
+        Dim Touche = Sub(Cellules As String, Caractere As Char)
+                         G.ClearSelection()
+                         For Each c In Cellules.Split(" "c) : G.Item(c.Split(":"c)(0), CInt(c.Split(":"c)(1))).Selected = True : Next
+                         Appel("DataGridView_BD1_KeyPress", Nothing, New KeyPressEventArgs(Caractere))
+                     End Sub
+        Touche("DRANERO-NOM_BLOC:0 REPERE:1", ChrW(3))
+        Touche("DRANERO-NOM_BLOC:3", ChrW(22))
+        Assert.Equal("A,B,A,A,A", Liste(G, "DRANERO-NOM_BLOC"))
+        Assert.Equal("1,2,3,1,2", Liste(G, "REPERE"))
+        Touche("DRANERO-NOM_BLOC:0 REPERE:0 DRANERO-NOM_BLOC:1 REPERE:1", ChrW(3))
+        Touche("REPERE:2", ChrW(22))
+        Assert.Equal("1,2,A,B,2", Liste(G, "REPERE"))
     End Sub
 
     <Fact>

@@ -101,9 +101,10 @@ Public Class Trier_Variables_Fenetres_Tests
         Remplir(F.DataGridView_BD1, {"NOM", "LONGUEUR"}, {"b", "10"}, {"a", "9"}, {"c", "100"}, {"a", "2"})
         Assert.True(Jouer(New Dialog_Nœud_Trier, "BD1", "#COL#", "Décroissant"))
         Assert.Equal("100,10,9,2", Colonne(F.DataGridView_BD1, "LONGUEUR"))
+        F.DataGridView_BD1.Rows.Add("a", "") : F.DataGridView_BD1.Rows.Add("a")
         Assert.True(Jouer(New Dialog_Nœud_trier_2_colonnes, "BD1", "NOM", "LONGUEUR", "Croissant"))
-        Assert.Equal("a,a,b,c", Colonne(F.DataGridView_BD1, "NOM"))
-        Assert.Equal("2,9,10,100", Colonne(F.DataGridView_BD1, "LONGUEUR"))
+        Assert.Equal("a,a,a,a,b,c", Colonne(F.DataGridView_BD1, "NOM"))
+        Assert.Equal(",,2,9,10,100", Colonne(F.DataGridView_BD1, "LONGUEUR"))
         Erreur(Jouer(New Dialog_Nœud_trier_2_colonnes, "BD1", "NOM", "ABSENTE", "Croissant"))
     End Sub
 
